@@ -66,7 +66,7 @@ Partial Public Class frmChp_Poliza
             Genera_folio2()
 
             lblFolioCheque.Text = StrDup(intMaxDigFol - Len(intFolio2.ToString.Trim), "0") & intFolio2.ToString.Trim
-            lblFolioCheque.Text = Right(lblFolioCheque.Text.Trim, intDig)
+            lblFolioCheque.Text = Strings.Right(lblFolioCheque.Text.Trim, intDig)
 
             txtRef.Enabled = True
             txtRef.Text = lblFolioCheque.Text

@@ -548,7 +548,7 @@ Partial Public Class frmChp_Poliza
                         ' "0000000123", then "000123".
                         lblFolioCheque.Text = (StrDup(intMaxDigFol - Len(lblFolioCheque.Text.Trim), "0")) + lblFolioCheque.Text.Trim
 
-                        lblFolioCheque.Text = Right(lblFolioCheque.Text.Trim, intDig)
+                        lblFolioCheque.Text = Strings.Right(lblFolioCheque.Text.Trim, intDig)
                         txtRef.Text = lblFolioCheque.Text
                         strRef = txtRef.Text
 

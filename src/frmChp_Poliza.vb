@@ -249,7 +249,6 @@ Partial Public Class frmChp_Poliza
     Private strPrv As String
     Private darNivInf As SqlDataReader
     Private strNivInf As String
-    Private cmdNomCta As SqlCommand
     Private strNomCta As String
     Private strCtaM123 As String
     Private darImporte As SqlDataReader
@@ -275,7 +274,6 @@ Partial Public Class frmChp_Poliza
     Private intFolio As Integer
     Private intFolioCheque As Integer
     Private strIncFolio2 As String
-    Private cmdFolio2 As SqlCommand
     Private strFolio2 As String
     Private intFolio2 As Integer
     Private intFolioCheque2 As Integer

@@ -1,0 +1,23 @@
+Public Class ArranqueTests
+
+    <Fact>
+    Public Sub El_arranque_llena_los_globales_y_abre_la_ventana_principal()
+        Carga_Globales()
+        Dim strAno As String = Today.Year.ToString
+        Assert.Equal("000001", modClaveLicencia)
+        Assert.Equal(Format(Today.Month, "00"), modMesOpe)
+        Assert.Equal(strAno, modAno)
+        Assert.Contains("Initial Catalog=BDCnt_000001_" & strAno & ";", modstrcnnBDCnt)
+        Assert.Contains("Initial Catalog=BDCxp_000001_" & strAno & ";", modstrcnnBDCxp)
+        Assert.Contains("Initial Catalog=BDOpe_000001;", modstrcnnBDOpe)
+        Assert.Contains("Initial Catalog=BDDot_000001_" & strAno & ";", modstrcnnBDDot)
+        Assert.StartsWith("Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql, modstrcnnBDCnt)
+        Assert.Equal("ADMIN", modUsuario)
+
+        Using frm As New frmChp_Principal
+            frm.Show()
+            Assert.Equal(6, frm.mnuSistema.MenuItems.Count)
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,83 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Lo que comparten las pruebas: el arranque, la base de datos y las ventanas modales.
+Public Module Ayudante
+
+    Private bolIniciado As Boolean
+
+    ' Llena los globales como el arranque; MIVIREL_SVRSQL apunta a otro servidor de prueba.
+    Public Sub Inicia()
+        If bolIniciado Then Return
+        Carga_Globales()
+        Dim strSvr As String = Environment.GetEnvironmentVariable("MIVIREL_SVRSQL")
+        If strSvr <> "" Then
+            modstrcnnBDCnt = modstrcnnBDCnt.Replace(modSvrSql, strSvr)
+            modstrcnnBDCxp = modstrcnnBDCxp.Replace(modSvrSql, strSvr)
+            modstrcnnBDOpe = modstrcnnBDOpe.Replace(modSvrSql, strSvr)
+            modstrcnnBDDot = modstrcnnBDDot.Replace(modSvrSql, strSvr)
+            modSvrSql = strSvr
+        End If
+        bolIniciado = True
+    End Sub
+
+    Public Function Consulta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray objValores() As Object) As DataTable
+        Dim datTabla As New DataTable
+        Using cnn As New SqlConnection(strCnn)
+            Dim dap As New SqlDataAdapter(Prepara(strSql, cnn, objValores))
+            dap.Fill(datTabla)
+        End Using
+        Return datTabla
+    End Function
+
+    Public Function Ejecuta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray objValores() As Object) As Integer
+        Using cnn As New SqlConnection(strCnn)
+            cnn.Open()
+            Return Prepara(strSql, cnn, objValores).ExecuteNonQuery()
+        End Using
+    End Function
+
+    ' Los valores van como @p0, @p1...
+    Private Function Prepara(ByVal strSql As String, ByVal cnn As SqlConnection, ByVal objValores() As Object) As SqlCommand
+        Dim cmd As New SqlCommand(strSql, cnn)
+        For intI As Integer = 0 To objValores.Length - 1
+            cmd.Parameters.AddWithValue("@p" & intI, If(objValores(intI), DBNull.Value))
+        Next
+        Return cmd
+    End Function
+
+    ' Corre accion; cada ventana modal que se abra mientras tanto pasa a atiende (que debe cerrarla)
+    ' o se cierra. Devuelve el texto de cada una (el mensaje en un MessageBox).
+    Public Function Con_Dialogos(ByVal accion As Action, Optional ByVal atiende As Action(Of Form) = Nothing) As List(Of String)
+        Dim lstTextos As New List(Of String)
+        Dim lstVistas As New List(Of Form)
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If frm.Modal AndAlso frm.Visible AndAlso Not lstVistas.Contains(frm) Then
+                                         lstVistas.Add(frm)
+                                         lstTextos.Add(Texto(frm))
+                                         If atiende Is Nothing Then frm.Close() Else atiende(frm)
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            accion()
+        Finally
+            tmr.Stop()
+            tmr.Dispose()
+        End Try
+        Return lstTextos
+    End Function
+
+    ' El mensaje de un MessageBox de Mono está en un campo privado de su forma.
+    Public Function Texto(ByVal frm As Form) As String
+        Dim fld As FieldInfo = frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        If fld IsNot Nothing Then Return CStr(fld.GetValue(frm))
+        Return frm.Text
+    End Function
+
+End Module
