@@ -549,7 +549,7 @@ Partial Public Class frmChp_Poliza
             If Val(Today.Month.ToString) = Val(modMesOpe) Then
                 dtpFecha.MinDate = New Date(CInt(modAno), CInt(modMesOpe), 1)
                 dtpFecha.MaxDate = Today.Date
-                dtpFecha.Text = Today.ToString()
+                dtpFecha.Text = Today.ToShortDateString()
             Else
                 dtpFecha.MinDate = New Date(CInt(modAno), CInt(modMesOpe), 1)
                 ' In any other month, the last allowed day is modDia. It must be a valid day of
