@@ -1,4 +1,5 @@
 Imports System.Configuration
+Imports System.Data.SqlClient
 Imports System.Globalization
 
 ' Módulo del sistema de cheques: datos que pasan entre formas y el arranque del programa.
@@ -78,6 +79,11 @@ Public Module basChp
 
     Public Sub Main()
         Carga_Globales()
+        Try
+            Carga_Parametros()
+        Catch exc As Exception
+            MessageBox.Show(exc.Message, "Sistema de Cheques Póliza", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         Application.EnableVisualStyles()
         Application.Run(New frmChp_Principal)
     End Sub
@@ -104,6 +110,38 @@ Public Module basChp
         modstrcnnBDCxp = strCnn & modstrBDCxp & ";POOLING=FALSE"
         modstrcnnBDOpe = strCnn & "BDOpe_" & modClaveLicencia & ";POOLING=FALSE"
         modstrcnnBDDot = strCnn & "BDDot_" & modClaveLicencia & "_" & modAno & ";POOLING=FALSE"
+    End Sub
+
+    ' Lee los parámetros de contabilidad (CntPrm '0001') y prueba la base de datos de proveedores.
+    Public Sub Carga_Parametros()
+        Using cnnBDCnt As New SqlConnection(modstrcnnBDCnt)
+            Dim cmdPrm As New SqlCommand("SELECT CntPrm_Emp, CntPrm_VecCnt, CntPrm_Leyenda, CntPrm_TipCam, CntPrm_Imp, " & _
+                "CntPrm_Iva0, CntPrm_Iva1, CntPrm_Iva2, CntPrm_Iva3, CntPrm_CtaAju, CntPrm_VecAud FROM CntPrm WHERE CntPrm_Cve = @Cve", cnnBDCnt)
+            cmdPrm.Parameters.AddWithValue("@Cve", "0001")
+            cnnBDCnt.Open()
+            Dim darPrm As SqlDataReader = cmdPrm.ExecuteReader()
+            If darPrm.Read() Then
+                modNombreEmpresa = darPrm("CntPrm_Emp").ToString.Trim
+                modVecCnt = darPrm("CntPrm_VecCnt").ToString.Trim
+                modLeyenda = darPrm("CntPrm_Leyenda").ToString.Trim
+                modTipCamb = darPrm("CntPrm_TipCam").ToString
+                modExhPol = darPrm("CntPrm_Imp").ToString
+                mIva0 = Val(darPrm("CntPrm_Iva0").ToString)
+                mIva1 = Val(darPrm("CntPrm_Iva1").ToString)
+                mIva2 = Val(darPrm("CntPrm_Iva2").ToString)
+                mIva3 = Val(darPrm("CntPrm_Iva3").ToString)
+                modCtaAju = darPrm("CntPrm_CtaAju").ToString.Trim
+                modVecAud = darPrm("CntPrm_VecAud").ToString
+            End If
+        End Using
+        Try
+            Using cnnBDOpe As New SqlConnection(modstrcnnBDOpe)
+                cnnBDOpe.Open()
+            End Using
+            modStaCnx = "1"
+        Catch exc As SqlException
+            modStaCnx = "0"
+        End Try
     End Sub
 
 End Module

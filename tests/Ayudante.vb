@@ -20,6 +20,7 @@ Public Module Ayudante
             modstrcnnBDDot = modstrcnnBDDot.Replace(modSvrSql, strSvr)
             modSvrSql = strSvr
         End If
+        Carga_Parametros()
         bolIniciado = True
     End Sub
 
