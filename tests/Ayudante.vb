@@ -74,6 +74,29 @@ Public Module Ayudante
         Return lstTextos
     End Function
 
+    ' Una tecla en un control, como la oprime el usuario: KeyDown, KeyPress (si es un carácter) y KeyUp.
+    Public Sub Tecla(ByVal ctl As Control, ByVal k As Keys)
+        Dim tipo As Type = GetType(Control)
+        Dim flg As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        tipo.GetMethod("OnKeyDown", flg).Invoke(ctl, New Object() {New KeyEventArgs(k)})
+        If k = Keys.Enter OrElse k = Keys.Escape Then
+            tipo.GetMethod("OnKeyPress", flg).Invoke(ctl, New Object() {New KeyPressEventArgs(ChrW(k))})
+        End If
+        tipo.GetMethod("OnKeyUp", flg).Invoke(ctl, New Object() {New KeyEventArgs(k)})
+    End Sub
+
+    ' Escribe el texto en la caja y oprime Enter.
+    Public Sub Captura(ByVal txt As Control, ByVal strTexto As String)
+        txt.Text = strTexto
+        Tecla(txt, Keys.Enter)
+    End Sub
+
+    ' Oprime el botón de la barra de herramientas que está en la posición intBoton.
+    Public Sub Boton(ByVal tba As ToolBar, ByVal intBoton As Integer)
+        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(tba, New Object() {New ToolBarButtonClickEventArgs(tba.Buttons(intBoton))})
+    End Sub
+
     ' El mensaje de un MessageBox de Mono está en un campo privado de su forma.
     Public Function Texto(ByVal frm As Form) As String
         Dim fld As FieldInfo = frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
