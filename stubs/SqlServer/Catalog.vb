@@ -133,7 +133,7 @@ Partial Public Class Catalog
                             Dim n = r.GetName(i), hint As String = Nothing
                             h.TryGetValue(n, hint)
                             Dim t = If(decl(i) IsNot Nothing, ColT.FromDecl(decl(i)), FromValues(If(hint Is Nothing, Nothing, ColT.FromDecl(hint)), rows, i))
-                            t.Name = If(Regex.IsMatch(n, "^[\w#@$]*$"), n, "")
+                            t.Name = If(Regex.IsMatch(n, "^[A-Za-z_#@][\w#@$]*$"), n, "")
                             types.Add(t)
                         Next
                     End If
@@ -330,27 +330,27 @@ Partial Public Class Catalog
 
     ' An RPC request: sp_executesql (its text, its declaration string, its @parameters) or a procedure by name.
     Public Sub Rpc(m As Byte())
-        Dim r As New TdsIn With {.D = m, .P = BitConverter.ToInt32(m, 0)}
-        Dim nl = r.U16(), name = If(nl = &HFFFF, If(r.U16() = 10, "sp_executesql", "?"), r.Str(nl))
-        r.U16()
-        Dim ps As New List(Of KeyValuePair(Of String, Object))
-        While r.P < m.Length
-            Dim pn = r.Str(r.B())
-            r.B()
-            ps.Add(New KeyValuePair(Of String, Object)(If(pn = "" OrElse pn.StartsWith("@"), pn, "@" & pn), r.Value()))
-        End While
         Depth = 1 : Failed = False
-        If CI.Equals(name, "sp_executesql") Then
-            Dim vars As New Dictionary(Of String, Object)(CI)
-            For Each p In ps.Skip(2) : vars(p.Key) = p.Value : Next
-            Run(CStr(ps(0).Value), vars)
-        Else
-            Try
+        Try
+            Dim r As New TdsIn With {.D = m, .P = BitConverter.ToInt32(m, 0)}
+            Dim nl = r.U16(), name = If(nl = &HFFFF, If(r.U16() = 10, "sp_executesql", "?"), r.Str(nl))
+            r.U16()
+            Dim ps As New List(Of KeyValuePair(Of String, Object))
+            While r.P < m.Length
+                Dim pn = r.Str(r.B())
+                r.B()
+                ps.Add(New KeyValuePair(Of String, Object)(If(pn = "" OrElse pn.StartsWith("@"), pn, "@" & pn), r.Value()))
+            End While
+            If CI.Equals(name, "sp_executesql") Then
+                Dim vars As New Dictionary(Of String, Object)(CI)
+                For Each p In ps.Skip(2) : vars(p.Key) = p.Value : Next
+                Run(CStr(ps(0).Value), vars)
+            Else
                 CallProc(name, ps)
-            Catch ex As Exception
-                Failed = True : Out.Err(If(TypeOf ex Is SqlErr, CType(ex, SqlErr).Num, 50000), 16, ex.Message)
-            End Try
-        End If
+            End If
+        Catch ex As Exception
+            Failed = True : Out.Err(If(TypeOf ex Is SqlErr, CType(ex, SqlErr).Num, 50000), 16, ex.Message)
+        End Try
         Depth = 0
         Out.B(&H79) : Out.I32(If(Failed, -6, 0))
         Out.Done(&HFE, If(Failed, 2, 0), &HE0, 0)

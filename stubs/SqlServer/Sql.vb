@@ -303,10 +303,9 @@ Partial Public Class Catalog
             For Each it In Items(t, j, "FROM")
                 Dim n = it.Count, name As String = Nothing
                 If n = 0 Then Continue For
-                If n >= 2 AndAlso it(n - 1).IsName() AndAlso Not it(n - 2).Op(".") AndAlso (it(n - 2).Iz("AS") OrElse Not it(n - 2).K = "o"c) Then
+                If n >= 2 AndAlso it(n - 1).IsName() AndAlso (it(n - 2).K <> "o"c OrElse it(n - 2).Op(")")) Then
                     name = it(n - 1).T
                     it = it.Take(If(it(n - 2).Iz("AS"), n - 2, n - 1)).ToList()
-                    If it.Count = 1 AndAlso it(0).K = "w"c Then Continue For
                 Else
                     name = Render(it)
                 End If

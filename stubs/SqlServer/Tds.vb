@@ -233,6 +233,13 @@ Public Class TdsIn
                 If tp = &HE7 OrElse tp = &HEF Then Return Encoding.Unicode.GetString(data)
                 If tp = &HA7 OrElse tp = &HAF Then Return Encoding.GetEncoding(1252).GetString(data)
                 Return data
+            Case &H63, &H23, &H22 ' NTEXT TEXT IMAGE
+                Bytes(4)
+                If tp <> &H22 Then Bytes(5)
+                Dim n = BitConverter.ToInt32(Bytes(4), 0)
+                If n < 0 Then Return Nothing
+                Dim data = Bytes(n)
+                Return If(tp = &H63, Encoding.Unicode.GetString(data), If(tp = &H23, CObj(Encoding.GetEncoding(1252).GetString(data)), data))
             Case &H28 ' DATEN
                 Dim n = B()
                 If n = 0 Then Return Nothing
