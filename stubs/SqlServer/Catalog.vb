@@ -90,11 +90,7 @@ Partial Public Class Catalog
             Next
             Tabs(CStr(r(1))) = tc
         Next
-        Dim h As New Dictionary(Of String, String)(CI)
-        For Each v In views : AddHints(Lex(v), h) : Next
-        For Each kv In h
-            If Not Cols.ContainsKey(kv.Key) Then Cols(kv.Key) = kv.Value
-        Next
+        For Each v In views : AddHints(Lex(v), Cols) : Next
     End Sub
 
     Function TableCols(name As String) As Dictionary(Of String, String)
@@ -346,7 +342,7 @@ Partial Public Class Catalog
                 For Each p In ps.Skip(2) : vars(p.Key) = p.Value : Next
                 Run(CStr(ps(0).Value), vars)
             Else
-                CallProc(name, ps)
+                CallProc(Regex.Replace(name, "^\[?dbo\]?\.", "", RegexOptions.IgnoreCase).Trim("["c, "]"c), ps)
             End If
         Catch ex As Exception
             Failed = True : Out.Err(If(TypeOf ex Is SqlErr, CType(ex, SqlErr).Num, 50000), 16, ex.Message)
