@@ -1,6 +1,7 @@
 ' Stand-in for the Crystal Reports runtime (CrystalDecisions.*), which cannot be had on this machine.
 ' It holds only the types and members that MiviRel's report classes and frmChp_ImpReportes call.
-' No .rpt design is read or rebuilt: a report keeps its data source and its parameter values.
+' No .rpt design is read or rebuilt: a report keeps its data source and its parameter values, and
+' the viewer shows the report's name, each parameter with its value and the rows in a plain grid.
 
 Namespace CrystalDecisions.Shared
 
@@ -38,6 +39,24 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Private mReportDefinition As New ReportDefinition
         Private mDataDefinition As New DataDefinition
+        Friend mDatos As System.Data.DataTable
+
+        ' Each Parameter_X property of the report class names the parameter at its index.
+        Public Sub New()
+            For Each prop As System.Reflection.PropertyInfo In Me.GetType().GetProperties()
+                If prop.Name.StartsWith("Parameter_") Then CType(prop.GetValue(Me, Nothing), ParameterFieldDefinition).Name = prop.Name.Substring(10)
+            Next
+        End Sub
+
+        Public Sub SetDataSource(ByVal dataTable As System.Data.DataTable)
+            mDatos = dataTable
+        End Sub
+
+        Public Sub SetParameterValue(ByVal name As String, ByVal val As Object)
+            Dim par As ParameterFieldDefinition = mDataDefinition.ParameterFields.mLista.Find(Function(p) p.Name = name)
+            If par Is Nothing Then Throw New System.ArgumentException("Invalid parameter name: " & name)
+            par.Valor = val
+        End Sub
 
         Public Overridable Property ResourceName() As String
         Public Overridable Property NewGenerator() As Boolean
@@ -85,7 +104,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
     End Class
 
     Public Class ParameterFieldDefinitions
-        Private mLista As New System.Collections.Generic.List(Of ParameterFieldDefinition)
+        Friend mLista As New System.Collections.Generic.List(Of ParameterFieldDefinition)
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As ParameterFieldDefinition
             Get
@@ -99,6 +118,41 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
     Public Class ParameterFieldDefinition
         Implements CrystalDecisions.Shared.IParameterField
+        Friend Name As String
+        Friend Valor As Object
+    End Class
+
+End Namespace
+
+Namespace CrystalDecisions.Windows.Forms
+
+    Public Class CrystalReportViewer
+        Inherits System.Windows.Forms.Control
+
+        Private mReportSource As Object
+        Private lblReporte As New System.Windows.Forms.Label With {.Dock = System.Windows.Forms.DockStyle.Top, .AutoSize = True}
+        Private grdReporte As New System.Windows.Forms.DataGrid With {.Dock = System.Windows.Forms.DockStyle.Fill, .ReadOnly = True}
+
+        Public Sub New()
+            Controls.Add(grdReporte)
+            Controls.Add(lblReporte)
+        End Sub
+
+        Public Property ReportSource() As Object
+            Get
+                Return mReportSource
+            End Get
+            Set(ByVal value As Object)
+                mReportSource = value
+                Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = value
+                Dim strTexto As String = rpt.ResourceName
+                For Each par As CrystalDecisions.CrystalReports.Engine.ParameterFieldDefinition In rpt.DataDefinition.ParameterFields.mLista
+                    strTexto &= vbCrLf & par.Name & ": " & par.Valor
+                Next
+                lblReporte.Text = strTexto
+                grdReporte.DataSource = rpt.mDatos
+            End Set
+        End Property
     End Class
 
 End Namespace
