@@ -305,7 +305,7 @@ Partial Public Class frmChp_ConsultarAudCxp
         Ejecuta_Proceso()
         'Amarrar Data VIew a la grid
         grdBan.DataSource = davBan
-        If grdBan.CurrentRowIndex <> -1 Then
+        If davBan.Count > 0 Then
             grdBan.Select(0)
         End If
     End Sub

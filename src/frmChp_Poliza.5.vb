@@ -91,6 +91,9 @@ Partial Public Class frmChp_Poliza
         If modStaCnxCxp = "1" Then
             Leer_ParametrosCxp()
         End If
+        ' Under Mono a hidden control gets no handle, and a DataGrid without one cannot move its
+        ' current row, which grdDoc's loops over the paid documents do.
+        grdDoc.Handle.ToString()
 
         Conexion_a_Dot()
 

@@ -1,0 +1,164 @@
+' La interfase a Cuentas por Pagar: pagar con el cheque los documentos del proveedor, y sus parámetros.
+' Claves propias: bancos '81'-'82', proveedores '81001'-'81002', cuentas bajo '8100'.
+Public Class CuentasPorPagarTests
+    Implements IDisposable
+
+    Private strVecCnt As String
+    Private strOfrecidos, strFalta As String
+
+    Public Sub New()
+        Inicia()
+        For Each strCta As String In {"8100", "8100 0001", "8100 0002"}
+            Ejecuta(modstrcnnBDCnt, "DELETE FROM CntCat WHERE CntCat_Clave = @p0", strCta)
+            Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCat (CntCat_Clave, CntCat_Nom) VALUES (@p0, @p1)", strCta, "CXP " & strCta)
+        Next
+        ' La interfase a Cuentas por Pagar (posición 7) y la DIOT (12) encendidas mientras dura la prueba, en el
+        ' global y en CntPrm (frmChp_DatGrl vuelve a leerlo).
+        strVecCnt = modVecCnt
+        Dim strVec As String = modVecCnt
+        Mid(strVec, 7, 1) = "1"
+        Mid(strVec, 12, 1) = "1"
+        Vector(strVec)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Vector(strVecCnt)
+    End Sub
+
+    Private Sub Vector(ByVal strVec As String)
+        modVecCnt = strVec
+        Ejecuta(modstrcnnBDCnt, "UPDATE CntPrm SET CntPrm_VecCnt = @p0 WHERE CntPrm_Cve = '0001'", strVec)
+    End Sub
+
+    ' El banco, el proveedor y sus facturas (número, total con IVA al 16%), cada una con su renglón de la DIOT.
+    Private Sub Datos(ByVal strBan As String, ByVal strPrv As String, ByVal ParamArray objDocs() As Object)
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO ChpBan (ChpBan_Num, ChpBan_Nom, ChpBan_Suc, ChpBan_Cta, ChpBan_CtaCnt, ChpBan_BanSat) " & _
+            "VALUES (@p0, 'BANCO OCHENTA', 'CENTRO', '0123456789', '8100 0001', '002')", strBan)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Cta, OpePrv_Zon) " & _
+            "VALUES (@p0, 'PRU810101AB1', 'PROVEEDOR OCHENTA', '8100 0002', '81')", strPrv)
+        For intI As Integer = 0 To objDocs.Length - 1 Step 2
+            Dim decVa As Decimal = objDocs(intI + 1) / 1.16D
+            Ejecuta(modstrcnnBDCxp, "INSERT INTO CxpCdx (CxpCdx_Cve, CxpCdx_Doc, CxpCdx_Num, CxpCdx_Prv, CxpCdx_Nom, CxpCdx_Nat, " & _
+                "CxpCdx_Hab, CxpCdx_Fec, CxpCdx_Ven, CxpCdx_Tca, CxpCdx_Tip, CxpCdx_Pol) " & _
+                "VALUES (@p0, @p1, '01', @p2, 'PROVEEDOR OCHENTA', '2', @p3, @p4, @p4, 1, '001', 'CP01000001')",
+                strPrv & objDocs(intI) & "01", objDocs(intI), strPrv, objDocs(intI + 1), Today)
+            Ejecuta(modstrcnnBDDot, "INSERT INTO DotDoc (DotDoc_Cve, DotDoc_Tip, DotDoc_Prv, DotDoc_Doc, DotDoc_Va15, DotDoc_Iva15, " & _
+                "DotDoc_VaTot, DotDoc_IvaTot) VALUES (@p0, '0', @p1, @p2, @p3, @p4, @p3, @p4)",
+                "0" & strPrv & objDocs(intI), strPrv, objDocs(intI), decVa, objDocs(intI + 1) - decVa)
+        Next
+    End Sub
+
+    Private Function Poliza() As frmChp_Poliza
+        Dim frm As New frmChp_Poliza
+        Con_Dialogos(Sub() frm.Show())
+        Return frm
+    End Function
+
+    ' Banco y proveedor tecleados; el importe y Enter abren los documentos, que atiende recibe.
+    Private Sub Cheque(ByVal frm As frmChp_Poliza, ByVal strBan As String, ByVal strPrv As String, ByVal atiende As Action(Of Form))
+        frm.txtBan.Text = strBan
+        frm.txtProveedor.Text = strPrv
+        Con_Dialogos(Sub() Captura(frm.txtImporte, "1,740.00"), atiende)
+    End Sub
+
+    ' Atiende frmChp_ConsultarDocs: anota los documentos ofrecidos, paga cada uno en orden y acepta.
+    Private Function Paga(ByVal ParamArray strPagos() As String) As Action(Of Form)
+        Return Sub(frm)
+                   Dim frmDoc As frmChp_ConsultarDocs = frm
+                   Dim dav As DataView = frmDoc.grdDoc.DataSource
+                   strOfrecidos = String.Join(", ", dav.Cast(Of DataRowView).Select(Function(r) r("aDoc") & " " & Format(r("aSal"), "#,##0.00")))
+                   frmDoc.grdDoc.CurrentRowIndex = 0
+                   For Each strPago As String In strPagos
+                       Captura(frmDoc.txtPago, strPago)
+                   Next
+                   strFalta = frmDoc.lblFalta.Text
+                   frmDoc.txtConcepto.Text = "PAGO DE FACTURAS"
+                   frmDoc.btnAceptar.PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Pagar_los_documentos_con_el_cheque_graba_sus_pagos_y_la_diot_y_la_auditoria_lo_marca_registrado()
+        Datos("81", "81001", "8101", 1160D, "8102", 580D)
+        Using frm As frmChp_Poliza = Poliza()
+            Cheque(frm, "81", "81001", Paga("1160", "580"))
+            Assert.Equal("8101 1,160.00, 8102 580.00", strOfrecidos)
+            Assert.Equal("0.00", strFalta)
+            ' El cargo al proveedor con el concepto capturado y el abono al banco.
+            Assert.Equal({"8100 0002 PAGO DE FACTURAS 1740 0", "8100 0001 PROVEEDOR OCHENTA   F/00000001 0 1740"},
+                         frm.davCdx.Cast(Of DataRowView).Select(Function(r) String.Join(" ", r("aCta"), r("aDes"), CDec(r("aDeb")).ToString("0"), CDec(r("aHab")).ToString("0"))))
+            Assert.Equal({"1,740.00", "1,740.00"}, {frm.lblDebe.Text, frm.lblHaber.Text})
+            Assert.Empty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+        End Using
+        Dim strPol As String = Consulta(modstrcnnBDCnt, "SELECT ChpChe_Clave FROM ChpChe WHERE ChpChe_Ban = '81' AND ChpChe_Prv = '81001'").Rows(0)(0)
+        Dim datCxp As DataTable = Consulta(modstrcnnBDCxp, "SELECT CxpCdx_Cve, CxpCdx_Deb, CxpCdx_Des, CxpCdx_Pol, CxpCdx_Ban " & _
+            "FROM CxpCdx WHERE CxpCdx_Tip = '021' AND CxpCdx_Prv = '81001' ORDER BY CxpCdx_Doc")
+        Assert.Equal({"81001810101 1160 PAGO DE FACTURAS " & strPol & " 81", "81001810201 580 PAGO DE FACTURAS " & strPol & " 81"},
+                     datCxp.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r("CxpCdx_Cve"), CDec(r("CxpCdx_Deb")).ToString("0"), r("CxpCdx_Des"), r("CxpCdx_Pol"), r("CxpCdx_Ban"))))
+        Dim datDot As DataTable = Consulta(modstrcnnBDDot, "SELECT DotDoc_Cve, DotDoc_Va15, DotDoc_Iva15, DotDoc_Org, DotDoc_Pol " & _
+            "FROM DotDoc WHERE DotDoc_Tip = '1' AND DotDoc_Prv = '81001' ORDER BY DotDoc_Cve")
+        Assert.Equal({"1810018101 1000.00 160.00 CHP " & strPol, "1810018102 500.00 80.00 CHP " & strPol},
+                     datDot.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r(0), CDec(r(1)).ToString("0.00"), CDec(r(2)).ToString("0.00"), r(3), r(4))))
+        Assert.Equal(0, Consulta(modstrcnnBDCxp, "SELECT * FROM vwDoc WHERE aPrv = '81001' AND aSal > 0").Rows.Count)
+
+        Using frmAud As New frmChp_ConsultarAudCxp
+            Con_Dialogos(Sub() frmAud.Show())
+            Con_Dialogos(Sub() Boton(frmAud.tbaPrincipal, 8))
+            Dim dav As DataView = frmAud.grdBan.DataSource
+            Assert.Equal("1", dav.Table.Select("aCve = '" & strPol & "'")(0)("aCxp"))
+        End Using
+    End Sub
+
+    ' Cerrar los documentos sin aceptar no registra movimientos; pagar menos que el cheque se rehúsa al grabar.
+    <Fact>
+    Public Sub Pagar_menos_que_el_cheque_se_rehusa_al_grabar()
+        Datos("82", "81002", "8201", 1160D, "8202", 580D)
+        Using frm As frmChp_Poliza = Poliza()
+            Cheque(frm, "82", "81002", Nothing)
+            Assert.False(modBanDoc)
+            Assert.Equal("", frm.lblReg.Text)
+            Con_Dialogos(Sub() Captura(frm.txtImporte, "1,740.00"), Paga("1160", "0"))
+            Assert.Equal("580.00", strFalta)
+            Assert.Equal("2", frm.lblReg.Text)
+            Assert.Equal({"La suma de documentos no es igual al importe del cheque"}, Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+        End Using
+        Assert.Equal(0, Consulta(modstrcnnBDCnt, "SELECT * FROM ChpChe WHERE ChpChe_Ban = '82'").Rows.Count)
+        Assert.Equal(0, Consulta(modstrcnnBDCxp, "SELECT * FROM CxpCdx WHERE CxpCdx_Tip = '021' AND CxpCdx_Prv = '81002'").Rows.Count)
+    End Sub
+
+    ' Datos generales (menú de la caja del banco) > Parámetros de Cuentas por Pagar: cambia la cuenta de IVA y graba.
+    <Fact>
+    Public Sub La_cuenta_de_iva_grabada_en_los_parametros_es_la_que_carga_la_poliza()
+        Dim datPrm As DataTable = Consulta(modstrcnnBDCxp, "SELECT CxpPrm_CtaIva, CxpPrm_NomIva FROM CxpPrm WHERE CxpPrm_Cve = '0001'")
+        Try
+            Using frm As frmChp_Poliza = Poliza()
+                Con_Dialogos(Sub() frm.mniDatGrl.PerformClick(),
+                             Sub(frmDlg)
+                                 Dim frmDat = TryCast(frmDlg, frmChp_DatGrl), frmPrm = TryCast(frmDlg, frmChp_ManParametrosCxp)
+                                 If frmDat IsNot Nothing Then
+                                     frmDat.BeginInvoke(Sub()
+                                                            Boton(frmDat.tbaPrincipal, 4)
+                                                            frmDat.Close()
+                                                        End Sub)
+                                 ElseIf frmPrm IsNot Nothing Then
+                                     frmPrm.txtCtaIva.Text = "8100 0003"
+                                     frmPrm.txtNomIva.Text = "IVA PENDIENTE OCHENTA"
+                                     frmPrm.BeginInvoke(Sub() frmPrm.btnGrabar.PerformClick())
+                                 Else
+                                     frmDlg.Close()
+                                 End If
+                             End Sub)
+            End Using
+            Assert.Equal(1, Consulta(modstrcnnBDCnt, "SELECT * FROM CntSeg WHERE CntSeg_Tipo = 'M' AND CntSeg_Actividad = @p0",
+                                     "Modificación: Parámetros de Cuentas por Pagar.").Rows.Count)
+            modCtaiva = ""
+            Using frm As frmChp_Poliza = Poliza()
+                Assert.Equal({"8100 0003", "IVA PENDIENTE OCHENTA"}, {modCtaiva, modNomCtaIva})
+            End Using
+        Finally
+            Ejecuta(modstrcnnBDCxp, "UPDATE CxpPrm SET CxpPrm_CtaIva = @p0, CxpPrm_NomIva = @p1 WHERE CxpPrm_Cve = '0001'",
+                    datPrm.Rows(0)(0), datPrm.Rows(0)(1))
+        End Try
+    End Sub
+
+End Class
