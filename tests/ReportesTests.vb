@@ -1,19 +1,9 @@
-Imports System.Reflection
-
 ' Cada impresión llega a frmChp_ImpReportes por el camino de la forma que la pide; la prueba lee
 ' lo que muestra su visor: el reporte, sus parámetros y los renglones.
 Public Class ReportesTests
 
     Private rpt As Object, strTexto As String, datRep As DataTable
     Private Const TITULO As String = "Sistema de Cheques Póliza - Reportes"
-
-    Private Shared Sub Tecla(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(Keys.Enter)})
-    End Sub
-
-    Private Shared Sub Boton(ByVal tba As ToolBar, ByVal intBoton As Integer)
-        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tba, {New ToolBarButtonClickEventArgs(tba.Buttons(intBoton))})
-    End Sub
 
     ' Corre accion; del frmChp_ImpReportes que abre guarda el reporte, el texto y los renglones del visor.
     Private Function Imprime(ByVal accion As Action) As List(Of String)
@@ -141,22 +131,18 @@ Public Class ReportesTests
         Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCat VALUES ('7100', 'BANCOS 71', '0'), ('7100 0071', 'BANCO 71', '0'), ('7100 0072', 'GASTOS 71', '0')")
         Using frm As New frmChp_Poliza
             frm.Show()
-            ' Mono 6.8: cuando un DataGrid de sólo lectura pasa de 0 a 1 renglón, su setting_current_cell
-            ' queda en True y CurrentRowIndex ya no cambia (Calcula_total sumaría el renglón 0 dos veces).
-            AddHandler CType(frm.grdCdx.DataSource, DataView).ListChanged,
-                Sub() GetType(DataGrid).GetField("setting_current_cell", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm.grdCdx, False)
             frm.txtBan.Text = "71"
             frm.txtDescripcionCheque.Text = "PAGUESE IMPRESION"
             frm.txtRfcBenef.Text = "XAXX010101000"
             frm.txtDescPoliza.Text = "PAGO IMPRESION"
             frm.txtImporte.Text = "1234.5"
-            Tecla(frm.txtImporte)
+            Tecla(frm.txtImporte, Keys.Enter)
             frm.txtCc1.Text = "7100"
             frm.txtCc2.Text = "0072"
-            Tecla(frm.txtCc3)
+            Tecla(frm.txtCc3, Keys.Enter)
             frm.txtConc.Text = "GASTO"
             frm.txtDebe.Text = "1234.50"
-            Tecla(frm.txtDebe)
+            Tecla(frm.txtDebe, Keys.Enter)
             Assert.Equal({TITULO}, Imprime(Sub() Boton(frm.tbaPrincipal, 30)))
         End Using
         Dim datChe As DataTable = Consulta(modstrcnnBDCnt, "SELECT ChpChe_Clave, ChpChe_Folio FROM ChpChe WHERE ChpChe_Ban = '71'")
