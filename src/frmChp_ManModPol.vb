@@ -40,8 +40,8 @@ Public Class frmChp_ManModPol
     Private Sub grdPol_Click(ByVal sender As Object, _
                 ByVal e As System.EventArgs) Handles grdPol.Click, _
                 grdPol.CurrentCellChanged
-        'Número de renglones en el grid?
-        If grdPol.CurrentRowIndex <> -1 Then
+        'Número de renglones en el grid? (Mono da 0 y no -1 en un grid vacío)
+        If davPol.Count > 0 Then
             'Selecciona el renglón original
             grdPol.Select(grdPol.CurrentRowIndex)
             Asigna_campos()
@@ -65,7 +65,7 @@ Public Class frmChp_ManModPol
             dapPol.Fill(dasPol, "grdPol")
             davPol = dasPol.Tables("grdPol").DefaultView
             grdPol.DataSource = davPol
-            If grdPol.CurrentRowIndex <> -1 Then
+            If davPol.Count > 0 Then
                 grdPol.Select(0)
                 Asigna_campos()
                 Exhibe_cdx()
