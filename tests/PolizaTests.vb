@@ -1,0 +1,101 @@
+' La póliza cheque (frmChp_Poliza): el cheque con su póliza, capturado como lo hace el usuario.
+Public Class PolizaTests
+
+    Private Shared lstBancos As New List(Of String)
+
+    ' Un banco en pesos con su cuenta 1102 0001 00<banco> y las cuentas de gastos 6000 0001 0001 y 0002.
+    Friend Shared Sub Banco(ByVal strBan As String)
+        Inicia()
+        If lstBancos.Count = 0 Then
+            For Each strCta As String In New String() {"1102|BANCOS", "1102 0001|BANCOS NACIONALES", _
+                "6000|GASTOS", "6000 0001|GASTOS DE OFICINA", "6000 0001 0001|PAPELERIA", "6000 0001 0002|LUZ"}
+                Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCat VALUES (@p0, @p1, '0')", strCta.Split("|"c)(0), strCta.Split("|"c)(1))
+            Next
+        End If
+        If lstBancos.Contains(strBan) Then Return
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCat VALUES (@p0, @p1, '0')", "1102 0001 00" & strBan, "BANCO " & strBan)
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO ChpBan VALUES (@p0, @p1, 'MATRIZ', @p2, @p3, 100, '0', NULL, 8, NULL, '002', 30, '002', 'N')", _
+            strBan, "BANCO " & strBan, "00112233" & strBan, "1102 0001 00" & strBan)
+        lstBancos.Add(strBan)
+    End Sub
+
+    Friend Shared Sub Cuenta(ByVal frm As frmChp_Poliza, ByVal strCta As String)
+        Dim strNiv() As String = strCta.Split(" "c)
+        frm.txtCc1.Text = strNiv(0) : frm.txtCc2.Text = strNiv(1) : frm.txtCc3.Text = strNiv(2)
+        Tecla(frm.txtCc4, Keys.Enter)
+    End Sub
+
+    ' Captura un cheque de 1,500.00 a JUAN PEREZ con dos gastos (1,000 y 500) y la línea automática del
+    ' banco, y lo graba con "Solo grabar"; devuelve los mensajes que mostró.
+    Friend Shared Function Graba_Cheque(ByVal frm As frmChp_Poliza, ByVal strBan As String) As List(Of String)
+        Return Con_Dialogos(Sub()
+                                Captura(frm.txtBan, strBan)
+                                Captura(frm.txtDescripcionCheque, "JUAN PEREZ")
+                                frm.txtRfcBenef.Text = "PEJJ800101AB1"
+                                Captura(frm.txtDescPoliza, "PAGO DE GASTOS")
+                                Captura(frm.txtImporte, "1500")
+                                Cuenta(frm, "6000 0001 0001")
+                                Captura(frm.txtConc, "PAPELERIA")
+                                Captura(frm.txtDebe, "1000")
+                                Cuenta(frm, "6000 0001 0002")
+                                Captura(frm.txtConc, "LUZ")
+                                Captura(frm.txtDebe, "500")
+                                Boton(frm.tbaPrincipal, 32)
+                            End Sub)
+    End Function
+
+    Private Shared Function Renglones(ByVal strSql As String, ByVal ParamArray objValores() As Object) As String()
+        Return Consulta(modstrcnnBDCnt, strSql, objValores).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Solo_grabar_escribe_el_cheque_su_poliza_y_sus_movimientos()
+        Banco("11")
+        Using frm As New frmChp_Poliza
+            Con_Dialogos(Sub() frm.Show())
+            Dim strFolio As String = frm.lblFolio.Text
+            Dim strClave As String = "CH" & modMesOpe & strFolio
+
+            Assert.Empty(Graba_Cheque(frm, "11"))
+
+            Assert.Equal({"00000101|11|0|JUAN PEREZ|1500.00|PAGO DE GASTOS"}, _
+                Renglones("SELECT ChpChe_Folio, ChpChe_Ban, ChpChe_Prv, ChpChe_Nombre, ChpChe_Imp, ChpChe_Concepto FROM ChpChe WHERE ChpChe_Clave = @p0", strClave))
+            Assert.Equal({"101"}, Renglones("SELECT ChpBan_Fol FROM ChpBan WHERE ChpBan_Num = '11'"))
+            Assert.Equal({"CH|" & modMesOpe & "|" & strFolio & "|PEJJ800101AB1|JUAN PEREZ|PAGO DE GASTOS"}, _
+                Renglones("SELECT CntPol_Tip, CntPol_Mes, CntPol_Fol, CntPol_Rfc, CntPol_Benef, CntPol_Des FROM CntPol WHERE CntPol_Clave = @p0", strClave))
+            Assert.Equal({"6000 0001 0001|PAPELERIA|1000.00|0.00", "6000 0001 0002|LUZ|500.00|0.00", "1102 0001 0011|JUAN PEREZ   F/00000101|0.00|1500.00"}, _
+                Renglones("SELECT CntCdx_Cta, CntCdx_Des, CntCdx_Deb, CntCdx_Hab FROM CntCdx WHERE CntCdx_Clave = @p0 ORDER BY CntCdx_Con", strClave))
+            ' La forma queda lista para el cheque siguiente.
+            Assert.Equal(Format(Val(strFolio) + 1, "000000"), frm.lblFolio.Text)
+            Assert.Equal("", frm.txtBan.Text)
+            Assert.Equal(0, frm.davCdx.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Una_cuenta_inexistente_y_una_poliza_descuadrada_se_rehusan()
+        Banco("12")
+        Using frm As New frmChp_Poliza
+            Con_Dialogos(Sub() frm.Show())
+            Dim lstMsg As List(Of String) = Con_Dialogos(Sub()
+                                                             Captura(frm.txtBan, "12")
+                                                             Captura(frm.txtDescripcionCheque, "PEDRO LOPEZ")
+                                                             frm.txtRfcBenef.Text = "LOPP800101AB1"
+                                                             Captura(frm.txtDescPoliza, "PAGO")
+                                                             Captura(frm.txtImporte, "1500")
+                                                             frm.txtCc1.Text = "9999"
+                                                         End Sub)
+            Assert.Equal({"No existe la cuenta de mayor 9999"}, lstMsg)
+
+            lstMsg = Con_Dialogos(Sub()
+                                      Cuenta(frm, "6000 0001 0001")
+                                      Captura(frm.txtConc, "PAPELERIA")
+                                      Captura(frm.txtDebe, "1000")
+                                      Boton(frm.tbaPrincipal, 32)
+                                  End Sub)
+            Assert.Equal({"La póliza está descuadrada" & vbCr & "Debe cuadrarla para registrarla. "}, lstMsg)
+            Assert.Empty(Renglones("SELECT * FROM ChpChe WHERE ChpChe_Ban = '12'"))
+        End Using
+    End Sub
+
+End Class
