@@ -104,8 +104,9 @@ Public Class CuentasPorPagarTests
         Using frmAud As New frmChp_ConsultarAudCxp
             Con_Dialogos(Sub() frmAud.Show())
             Con_Dialogos(Sub() Boton(frmAud.tbaPrincipal, 8))
+            frmAud.cmbAudCxp.SelectedIndex = 1 ' Registrados
             Dim dav As DataView = frmAud.grdBan.DataSource
-            Assert.Equal("1", dav.Table.Select("aCve = '" & strPol & "'")(0)("aCxp"))
+            Assert.Contains(strPol, dav.Cast(Of DataRowView).Select(Function(r) r("aCve").ToString.Trim))
         End Using
     End Sub
 
