@@ -20,4 +20,21 @@ Public Class ArranqueTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Cada_entrada_del_menu_abre_su_pantalla()
+        Inicia()
+        Using frm As New frmChp_Principal
+            frm.Show()
+            For Each mni As MenuItem In frm.mnuSistema.MenuItems
+                Dim lstVentanas As New List(Of String)
+                Dim lstTextos As List(Of String) = Con_Dialogos(Sub() mni.PerformClick(), Sub(f)
+                                                                                              lstVentanas.Add(f.GetType().Name)
+                                                                                              f.Close()
+                                                                                          End Sub)
+                Assert.StartsWith("frmChp_", lstVentanas(0))
+                Assert.StartsWith("Sistema de Cheques Póliza", lstTextos(0))
+            Next
+        End Using
+    End Sub
+
 End Class

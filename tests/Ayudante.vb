@@ -6,11 +6,8 @@ Imports System.Reflection
 ' Lo que comparten las pruebas: el arranque, la base de datos y las ventanas modales.
 Public Module Ayudante
 
-    Private bolIniciado As Boolean
-
     ' Llena los globales como el arranque; MIVIREL_SVRSQL apunta a otro servidor de prueba.
     Public Sub Inicia()
-        If bolIniciado Then Return
         Carga_Globales()
         Dim strSvr As String = Environment.GetEnvironmentVariable("MIVIREL_SVRSQL")
         If strSvr <> "" Then
@@ -21,7 +18,6 @@ Public Module Ayudante
             modSvrSql = strSvr
         End If
         Carga_Parametros()
-        bolIniciado = True
     End Sub
 
     Public Function Consulta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray objValores() As Object) As DataTable
