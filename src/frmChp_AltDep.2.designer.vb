@@ -163,6 +163,8 @@ Partial Class frmChp_AltDep
         Me.Label10 = New System.Windows.Forms.Label()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.GroupBox8 = New System.Windows.Forms.GroupBox()
+        Me.txtRfcBenef = New System.Windows.Forms.TextBox()
+        Me.lblBcoSat = New System.Windows.Forms.Label()
         Me.GroupBox3.SuspendLayout()
         Me.fraCta.SuspendLayout()
         Me.GroupBox4.SuspendLayout()
@@ -1333,9 +1335,10 @@ Partial Class frmChp_AltDep
         '
         Me.GroupBox6.Controls.Add(Me.txtBan)
         Me.GroupBox6.Controls.Add(Me.Label13)
+        Me.GroupBox6.Controls.Add(Me.lblBcoSat)
         Me.GroupBox6.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox6.Name = "GroupBox6"
-        Me.GroupBox6.Size = New System.Drawing.Size(80, 32)
+        Me.GroupBox6.Size = New System.Drawing.Size(120, 32)
         Me.GroupBox6.TabIndex = 1
         Me.GroupBox6.TabStop = False
         '
@@ -1392,6 +1395,7 @@ Partial Class frmChp_AltDep
         Me.fraCheque.Controls.Add(Me.lblleyenda)
         Me.fraCheque.Controls.Add(Me.txtImporte)
         Me.fraCheque.Controls.Add(Me.txtDescripcionCheque)
+        Me.fraCheque.Controls.Add(Me.txtRfcBenef)
         Me.fraCheque.Controls.Add(Me.Label12)
         Me.fraCheque.Controls.Add(Me.lblTipCam)
         Me.fraCheque.Controls.Add(Me.txtTipCam)
@@ -1428,9 +1432,9 @@ Partial Class frmChp_AltDep
         '
         'txtDescripcionCheque
         '
-        Me.txtDescripcionCheque.Location = New System.Drawing.Point(64, 72)
+        Me.txtDescripcionCheque.Location = New System.Drawing.Point(152, 72)
         Me.txtDescripcionCheque.Name = "txtDescripcionCheque"
-        Me.txtDescripcionCheque.Size = New System.Drawing.Size(560, 20)
+        Me.txtDescripcionCheque.Size = New System.Drawing.Size(472, 20)
         Me.txtDescripcionCheque.TabIndex = 1
         Me.txtDescripcionCheque.Text = "EMPRESA EJEMPLO, SA DE CV"
         '
@@ -1485,6 +1489,23 @@ Partial Class frmChp_AltDep
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(752, 176)
         Me.Label9.TabIndex = 0
+        '
+        'txtRfcBenef
+        '
+        Me.txtRfcBenef.Location = New System.Drawing.Point(56, 72)
+        Me.txtRfcBenef.Name = "txtRfcBenef"
+        Me.txtRfcBenef.Size = New System.Drawing.Size(96, 20)
+        Me.txtRfcBenef.TabIndex = 55
+        Me.ToolTip1.SetToolTip(Me.txtRfcBenef, "Rfc del beneficiario")
+        '
+        'lblBcoSat
+        '
+        Me.lblBcoSat.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblBcoSat.Location = New System.Drawing.Point(80, 8)
+        Me.lblBcoSat.Name = "lblBcoSat"
+        Me.lblBcoSat.Size = New System.Drawing.Size(32, 20)
+        Me.lblBcoSat.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.lblBcoSat, "Banco SAT")
         '
         'GroupBox8
         '

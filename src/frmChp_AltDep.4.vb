@@ -346,8 +346,8 @@ Partial Public Class frmChp_AltDep
             ElseIf lonCad = txtCc4.MaxLength Then
                 ' A full fourth group on Enter checks and displays the account again, because
                 ' TextChanged may already have moved on.
-                Verifica_Cc()
                 Exhibe_Sub2()
+                Verifica_Cc()
                 txtConc.Focus()
             End If
         End If
@@ -393,9 +393,9 @@ Partial Public Class frmChp_AltDep
             Leer_NomCta()
             If Not (strCtaM123 = Nothing) Then
                 lblDesc.Text = strCtaM123.Trim
+                Exhibe_Sub2()
                 Verifica_Cc()
                 Activar_cancelar(False)
-                Exhibe_Sub2()
                 txtConc.Focus()
             Else
                 MessageBox.Show("No existe la cuenta contable " & strCtaContab, "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -497,21 +497,20 @@ Partial Public Class frmChp_AltDep
                         txtDescripcionCheque.Text = ""
                     End Try
                     Try
-                        strCtaContabCh = darPrv.GetString(16).Trim
+                        strCtaContabPv = darPrv.GetString(16).Trim
                         ' Splits "cccc cccc cccc cccc" at positions 1, 6, 11 and 16. Each
                         ' assignment fires that box's TextChanged lookup in order.
-                        txtCc1.Text = Mid(strCtaContabCh, 1, 4)
-                        txtCc2.Text = Mid(strCtaContabCh, 6, 4)
-                        txtCc3.Text = Mid(strCtaContabCh, 11, 4)
-                        txtCc4.Text = Mid(strCtaContabCh, 16, 4)
-                        strCtaContab = strCtaContabCh
+                        txtCc1.Text = Mid(strCtaContabPv, 1, 4)
+                        txtCc2.Text = Mid(strCtaContabPv, 6, 4)
+                        txtCc3.Text = Mid(strCtaContabPv, 11, 4)
+                        txtCc4.Text = Mid(strCtaContabPv, 16, 4)
+                        strCtaContab = strCtaContabPv
                         Leer_CtaContab()
                         lblDesc.Text = strDesc
                     Catch ex As Exception
-                        ' Without a readable account, the check-account movements have no account
-                        ' key.
+                        ' Without a readable account, no account is proposed.
                         strCtaContab = ""
-                        strCtaContabCh = ""
+                        strCtaContabPv = ""
                     End Try
                     If strMon = "1" Then
                         Try

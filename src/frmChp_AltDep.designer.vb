@@ -87,5 +87,7 @@ Partial Class frmChp_AltDep
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents ToolBarButton26 As System.Windows.Forms.ToolBarButton
     Friend WithEvents Cheque As System.Windows.Forms.ToolBarButton
+    Friend WithEvents txtRfcBenef As System.Windows.Forms.TextBox
+    Friend WithEvents lblBcoSat As System.Windows.Forms.Label
 
 End Class
