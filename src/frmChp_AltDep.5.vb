@@ -285,9 +285,6 @@ Partial Public Class frmChp_AltDep
             strDes = Mid(strDes, 1, 150)
         End If
         If bolNuevoCdx = True Then
-            ' Mono's read-only DataGrid breaks for good when its current row is set while its list is
-            ' empty, as a first line would do: the grid shows davCdx only while it has lines.
-            If davCdx.Count = 0 Then grdCdx.DataSource = Nothing
             Try
                 With davCdx.AddNew
                     .BeginEdit()
@@ -330,7 +327,7 @@ Partial Public Class frmChp_AltDep
         decDebe = 0
         decHaber = 0
         intReg = CInt(davCdx.Count.ToString)
-        grdCdx.DataSource = IIf(intReg = 0, Nothing, davCdx)
+        ' Mono's DataGrid throws when its current row is set while it has no rows.
         If intReg > 0 Then grdCdx.CurrentRowIndex = 0
         For intI = 1 To intReg
             decDebe = decDebe + CDec(davCdx.Item(grdCdx.CurrentRowIndex).Item("aDeb"))

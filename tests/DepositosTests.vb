@@ -99,20 +99,28 @@ Public Class DepositosTests
     End Sub
 
     <Fact>
-    Public Sub Un_renglon_se_borra_del_grid_antes_de_grabar()
+    Public Sub Los_renglones_se_borran_del_grid_antes_de_grabar()
         Dim frm = Abre_Deposito()
         Abono(frm, "0002", "COBRO A CLIENTES", "600")
         Abono(frm, "0003", "INTERESES", "300")
+        Borra_Primero(frm)
+        Assert.Equal("5100 0003 0.00 300.00", Lineas(frm))
+        Assert.Equal("1", frm.lblReg.Text)
+        Assert.Equal("300.00", frm.lblHaber.Text)
+        Borra_Primero(frm)
+        Assert.Equal("", Lineas(frm))
+        Assert.Equal("0.00", frm.lblHaber.Text)
+        Abono(frm, "0002", "COBRO A CLIENTES", "1000")
+        Assert.Equal("5100 0002 0.00 1000.00|5100 0001 1000.00 0.00", Lineas(frm))
+        frm.Close()
+    End Sub
+
+    ' Clic en el primer renglón del grid y en el botón de borrar.
+    Private Sub Borra_Primero(ByVal frm As frmChp_AltDep)
         frm.grdCdx.CurrentRowIndex = 0
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdCdx, {EventArgs.Empty})
         Assert.True(frm.btnBorrar.Visible)
         frm.btnBorrar.PerformClick()
-        Assert.Equal("5100 0003 0.00 300.00", Lineas(frm))
-        Assert.Equal("1", frm.lblReg.Text)
-        Assert.Equal("300.00", frm.lblHaber.Text)
-        Abono(frm, "0002", "COBRO A CLIENTES", "700")
-        Assert.Equal("5100 0003 0.00 300.00|5100 0002 0.00 700.00|5100 0001 1000.00 0.00", Lineas(frm))
-        frm.Close()
     End Sub
 
 End Class
