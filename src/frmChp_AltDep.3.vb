@@ -661,8 +661,8 @@ Partial Public Class frmChp_AltDep
     Private Sub grdCdx_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.DoubleClick, grdCdx.Click
         Dim intFil As Integer = grdCdx.CurrentRowIndex
         Calcula_total()
+        grdCdx.CurrentRowIndex = intFil
         If Val(lblReg.Text) > 0 Then
-            grdCdx.CurrentRowIndex = intFil
             modClaveCnt = davCdx.Item(grdCdx.CurrentRowIndex).Item("aCta").ToString().Trim()
             Asigna_txtCC()
             lblDesc.Text = davCdx.Item(grdCdx.CurrentRowIndex).Item("aNom").ToString().Trim()

@@ -327,8 +327,7 @@ Partial Public Class frmChp_AltDep
         decDebe = 0
         decHaber = 0
         intReg = CInt(davCdx.Count.ToString)
-        ' Mono's DataGrid throws when its current row is set while it has no rows.
-        If intReg > 0 Then grdCdx.CurrentRowIndex = 0
+        grdCdx.CurrentRowIndex = 0
         For intI = 1 To intReg
             decDebe = decDebe + CDec(davCdx.Item(grdCdx.CurrentRowIndex).Item("aDeb"))
             decHaber = decHaber + CDec(davCdx.Item(grdCdx.CurrentRowIndex).Item("aHab"))
