@@ -1,16 +1,14 @@
 Public Class ModificarPolizaTests
 
-    ' La póliza cheque del banco strBan como la escriben Grabar_poliza y Grabar_Cdx (frmChp_Poliza.10.vb): 100.00
-    ' cargados a la cuenta 9100 01<ban> y abonados al banco 9100 00<ban>. Devuelve su clave.
+    ' Una póliza cheque grabada por frmChp_Poliza en el banco strBan: PAPELERIA 1,000, LUZ 500 y el banco 1,500.
     Private Function Poliza(ByVal strBan As String) As String
-        Dim strClave As String = "CH" & modMesOpe & "9100" & strBan
-        Ejecuta(modstrcnnBDCnt, "INSERT INTO CntPol VALUES (@p0, 'CH', @p1, @p2, @p3, 'CHP', '002', '0123456789', '', '', " &
-            "'XAXX010101000', 'BENEFICIARIO', '', 'POLIZA CHEQUE', 1, '02', 'N')", strClave, modMesOpe, "9100" & strBan, Format(Today, "yyyyMMdd"))
-        Dim strCdx As String = "Insert CntCdx (CntCdx_Clave,CntCdx_Cta,CntCdx_Nom,CntCdx_Des,CntCdx_Ref,CntCdx_Deb,CntCdx_Hab,CntCdx_Uuid," &
-            "CntCdx_Rfc,CntCdx_Tc) values (@p0,@p1,@p2,@p3,'00000001',@p4,@p5,'','XAXX010101000',1)"
-        Ejecuta(modstrcnnBDCnt, strCdx, strClave, "9100 01" & strBan, "GASTOS", "GASTO", 100D, 0D)
-        Ejecuta(modstrcnnBDCnt, strCdx, strClave, "9100 00" & strBan, "BANCO", "BENEFICIARIO   F/00000001", 0D, 100D)
-        Return strClave
+        PolizaTests.Banco(strBan)
+        Using frm As New frmChp_Poliza
+            Con_Dialogos(Sub() frm.Show())
+            Dim strClave As String = "CH" & modMesOpe & frm.lblFolio.Text
+            Assert.Empty(PolizaTests.Graba_Cheque(frm, strBan))
+            Return strClave
+        End Using
     End Function
 
     ' Abre "Modificar Póliza" en el banco de frmChp_Poliza, elige la póliza strClave, cambia sus movimientos
@@ -53,27 +51,26 @@ Public Class ModificarPolizaTests
 
     <Fact>
     Public Sub Modifica_el_concepto_y_los_importes_de_una_poliza_cheque()
-        Inicia()
-        Dim strClave As String = Poliza("91")
+        Dim strClave As String = Poliza("14")
         Dim lst = Modifica(strClave, Sub(grd)
                                          Celda(grd, 0, 2, "GASTO CORREGIDO")
                                          Celda(grd, 0, 3, "F-1")
-                                         Celda(grd, 0, 4, 150D)
-                                         Celda(grd, 1, 5, 150D)
+                                         Celda(grd, 0, 4, 1200D)
+                                         Celda(grd, 2, 5, 1700D)
                                      End Sub)
-        Assert.Equal({"Sistema de Cheques Póliza - Modificar Póliza", "150.00"}, lst)
-        Assert.Equal("9100 0191|GASTO CORREGIDO|F-1|150.00|0.00; 9100 0091|BENEFICIARIO   F/00000001|00000001|0.00|150.00", Movimientos(strClave))
+        Assert.Equal({"Sistema de Cheques Póliza - Modificar Póliza", "1700.00"}, lst)
+        Assert.Equal("6000 0001 0001|GASTO CORREGIDO|F-1|1200.00|0.00; 6000 0001 0002|LUZ|00000101|500.00|0.00; " & _
+            "1102 0001 0014|JUAN PEREZ   F/00000101|00000101|0.00|1700.00", Movimientos(strClave))
         Assert.Equal(1, Consulta(modstrcnnBDCnt, "SELECT * FROM CntSeg WHERE CntSeg_Tipo = 'M' AND CntSeg_Actividad = @p0",
-            "Modificación: Póliza CH910091, 150.00").Rows.Count)
+            "Modificación: Póliza CH" & Right(strClave, 6) & ", 1,700.00").Rows.Count)
     End Sub
 
     <Fact>
     Public Sub Una_poliza_descuadrada_no_se_graba()
-        Inicia()
-        Dim strClave As String = Poliza("92")
+        Dim strClave As String = Poliza("15")
         Dim strAntes As String = Movimientos(strClave)
-        Dim lst = Modifica(strClave, Sub(grd) Celda(grd, 0, 4, 120D))
-        Assert.Equal("La póliza está descuadrada: Debe 120.00, Haber 100.00" & vbCr & "Debe cuadrarla para registrarla. ", lst(1))
+        Dim lst = Modifica(strClave, Sub(grd) Celda(grd, 0, 4, 1200D))
+        Assert.Equal("La póliza está descuadrada: Debe 1,700.00, Haber 1,500.00" & vbCr & "Debe cuadrarla para registrarla. ", lst(1))
         Assert.Equal(strAntes, Movimientos(strClave))
     End Sub
 
