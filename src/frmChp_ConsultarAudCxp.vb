@@ -301,14 +301,11 @@ Partial Public Class frmChp_ConsultarAudCxp
         End Try
     End Sub
     Private Sub Procesa_grid()
-        ' Under Mono a read-only DataGrid left bound while a filter takes its view from no rows to
-        ' some loses track of its rows, so the grid is unbound while the filter changes.
-        grdBan.DataSource = Nothing
         'Aplica filtros y ordenamientos
         Ejecuta_Proceso()
         'Amarrar Data VIew a la grid
         grdBan.DataSource = davBan
-        If davBan.Count > 0 Then
+        If grdBan.CurrentRowIndex <> -1 Then
             grdBan.Select(0)
         End If
     End Sub

@@ -23,13 +23,13 @@ Partial Class frmChp_ConsultarDocs
         Me.lblImporte = New System.Windows.Forms.Label
         Me.grdDoc = New System.Windows.Forms.DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
-        Me.DocX = New System.Windows.Forms.DataGridTextBoxColumn
-        Me.NumX = New System.Windows.Forms.DataGridTextBoxColumn
-        Me.FechaX = New System.Windows.Forms.DataGridTextBoxColumn
-        Me.VenceX = New System.Windows.Forms.DataGridTextBoxColumn
-        Me.ImporteX = New System.Windows.Forms.DataGridTextBoxColumn
-        Me.SaldoX = New System.Windows.Forms.DataGridTextBoxColumn
-        Me.PagoX = New System.Windows.Forms.DataGridTextBoxColumn
+        Me.DocX = New MiviRel.DataGridTextBoxColumnNoActiveCell
+        Me.NumX = New MiviRel.DataGridTextBoxColumnNoActiveCell
+        Me.FechaX = New MiviRel.DataGridTextBoxColumnNoActiveCell
+        Me.VenceX = New MiviRel.DataGridTextBoxColumnNoActiveCell
+        Me.ImporteX = New MiviRel.DataGridTextBoxColumnNoActiveCell
+        Me.SaldoX = New MiviRel.DataGridTextBoxColumnNoActiveCell
+        Me.PagoX = New MiviRel.DataGridTextBoxColumnNoActiveCell
         Me.Label3 = New System.Windows.Forms.Label
         Me.txtPago = New ControlTextBoxDecimal.clase_TextBoxDecimal
         Me.Label4 = New System.Windows.Forms.Label
@@ -219,13 +219,13 @@ Partial Class frmChp_ConsultarDocs
     Friend WithEvents lblImporte As System.Windows.Forms.Label
     Friend WithEvents grdDoc As System.Windows.Forms.DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
-    Friend WithEvents DocX As System.Windows.Forms.DataGridTextBoxColumn
-    Friend WithEvents NumX As System.Windows.Forms.DataGridTextBoxColumn
-    Friend WithEvents FechaX As System.Windows.Forms.DataGridTextBoxColumn
-    Friend WithEvents VenceX As System.Windows.Forms.DataGridTextBoxColumn
-    Friend WithEvents ImporteX As System.Windows.Forms.DataGridTextBoxColumn
-    Friend WithEvents SaldoX As System.Windows.Forms.DataGridTextBoxColumn
-    Friend WithEvents PagoX As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DocX As MiviRel.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents NumX As MiviRel.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents FechaX As MiviRel.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents VenceX As MiviRel.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents ImporteX As MiviRel.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents SaldoX As MiviRel.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents PagoX As MiviRel.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents txtPago As ControlTextBoxDecimal.clase_TextBoxDecimal
     Friend WithEvents Label4 As System.Windows.Forms.Label
