@@ -3,7 +3,7 @@
 Public Class frmChp_ImpReportes
 
     Private Sub frmChp_ImpReportes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         ' ToTable lleva el filtro y el orden del grid.
         Dim datRep As DataTable = modDataView.ToTable()
         Select Case modRep
