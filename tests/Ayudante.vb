@@ -70,6 +70,13 @@ Public Module Ayudante
         Return lstTextos
     End Function
 
+    ' frmChp_Poliza abierta como desde el menú; cualquier mensaje de su carga se cierra.
+    Public Function Abre_Poliza() As frmChp_Poliza
+        Dim frm As New frmChp_Poliza
+        Con_Dialogos(Sub() frm.Show())
+        Return frm
+    End Function
+
     ' Una tecla en un control, como la oprime el usuario: KeyDown, KeyPress (si es un carácter) y KeyUp.
     Public Sub Tecla(ByVal ctl As Control, ByVal k As Keys)
         Dim tipo As Type = GetType(Control)

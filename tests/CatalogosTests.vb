@@ -18,13 +18,6 @@ Public Class CatalogosTests
             "VALUES (@p0, @p1, 'CENTRO', '0123456789', '6100 0001', '002')", strNum, strNom)
     End Sub
 
-    ' La póliza abierta como desde el menú; cualquier mensaje de su carga se cierra.
-    Private Function Poliza() As frmChp_Poliza
-        Dim frm As New frmChp_Poliza
-        Con_Dialogos(Sub() frm.Show())
-        Return frm
-    End Function
-
     ' Atiende el diálogo de consulta: elige el renglón cuya columna strCol vale strClave y oprime Insertar.
     Private Function Elige(ByVal strCol As String, ByVal strClave As String) As Action(Of Form)
         Return Sub(frm)
@@ -61,7 +54,7 @@ Public Class CatalogosTests
     <Fact>
     Public Sub Elegir_un_banco_lo_pone_en_la_poliza()
         Banco("61", "BANCO SESENTA Y UNO")
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Con_Dialogos(Sub() frm.mniConBan.PerformClick())
             Assert.Equal("", modClaveBan)
             Assert.Equal("", frm.txtBan.Text)
@@ -75,7 +68,7 @@ Public Class CatalogosTests
     Public Sub Elegir_un_proveedor_llena_el_beneficiario_y_su_cuenta()
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Cta, OpePrv_Zon) " & _
             "VALUES ('61001', 'PRU610101AB1', 'PROVEEDOR UNO', '6100 0001', '61')")
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Con_Dialogos(Sub() frm.mncPrv.PerformClick())
             Assert.Equal("", modClavePrv)
             Con_Dialogos(Sub() frm.mncPrv.PerformClick(), Elige("aCve", "61001"))
@@ -89,7 +82,7 @@ Public Class CatalogosTests
 
     <Fact>
     Public Sub Dar_de_alta_un_proveedor_lo_graba_y_la_poliza_lo_encuentra_una_clave_repetida_se_rehusa()
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Con_Dialogos(Sub() frm.mnuAltPrv.PerformClick(), Llena("61002", "PRU610202CD2", "PROVEEDOR DOS", "6100 0001", "61"))
             Dim datPrv As DataTable = Consulta(modstrcnnBDOpe, "SELECT * FROM OpePrv WHERE OpePrv_Cve = '61002'")
             Assert.Equal({"PRU610202CD2", "PROVEEDOR DOS", "6100 0001", "61"},
@@ -107,7 +100,7 @@ Public Class CatalogosTests
     <Fact>
     Public Sub Elegir_un_concepto_lo_escribe_en_el_movimiento()
         Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCon (CntCon_Clave, CntCon_Des) VALUES ('61C1', 'PAGO DE PAPELERIA')")
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Con_Dialogos(Sub() frm.ConConcMov.PerformClick())
             Assert.Equal("", modClaveConc)
             Con_Dialogos(Sub() frm.ConConcMov.PerformClick(), Elige("aCve", "61C1"))
@@ -117,7 +110,7 @@ Public Class CatalogosTests
 
     <Fact>
     Public Sub Dar_de_alta_un_concepto_lo_graba_y_la_poliza_lo_encuentra_sin_descripcion_se_rehusa()
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Dim lstMsg = Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 20), Llena("61C2", ""))
             Assert.Contains("Este campo requiere información", lstMsg)
             Assert.Equal(0, Consulta(modstrcnnBDCnt, "SELECT * FROM CntCon WHERE CntCon_Clave = '61C2'").Rows.Count)
@@ -135,7 +128,7 @@ Public Class CatalogosTests
     Public Sub Elegir_una_cuenta_del_catalogo_llena_las_cajas_de_la_cuenta()
         Cuenta("6100 0002", "LIMPIEZA")
         Banco("62", "BANCO SESENTA Y DOS")
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             frm.txtBan.Text = "62"
             Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 10))
             Assert.Equal("", modClaveCnt)
@@ -149,7 +142,7 @@ Public Class CatalogosTests
     <Fact>
     Public Sub Dar_de_alta_una_cuenta_la_graba_y_la_poliza_la_encuentra_sin_nivel_superior_o_repetida_se_rehusa()
         Banco("63", "BANCO SESENTA Y TRES")
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             frm.txtBan.Text = "63"
             Dim lstMsg = Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 12), Llena("6100 0009 0001", "SIN PADRE"))
             lstMsg.AddRange(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 12), Llena("6100 0001", "REPETIDA")))

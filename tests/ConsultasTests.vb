@@ -8,8 +8,7 @@ Public Class ConsultasTests
     Private Shared Function Cheque() As String
         If strClave Is Nothing Then
             PolizaTests.Banco("13")
-            Using frm As New frmChp_Poliza
-                Con_Dialogos(Sub() frm.Show())
+            Using frm As frmChp_Poliza = Abre_Poliza()
                 strClave = "CH" & modMesOpe & frm.lblFolio.Text
                 Assert.Empty(PolizaTests.Graba_Cheque(frm, "13"))
             End Using

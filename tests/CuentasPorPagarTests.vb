@@ -48,12 +48,6 @@ Public Class CuentasPorPagarTests
         Next
     End Sub
 
-    Private Function Poliza() As frmChp_Poliza
-        Dim frm As New frmChp_Poliza
-        Con_Dialogos(Sub() frm.Show())
-        Return frm
-    End Function
-
     ' Banco y proveedor tecleados; el importe y Enter abren los documentos, que atiende recibe.
     Private Sub Cheque(ByVal frm As frmChp_Poliza, ByVal strBan As String, ByVal strPrv As String, ByVal atiende As Action(Of Form))
         frm.txtBan.Text = strBan
@@ -80,7 +74,7 @@ Public Class CuentasPorPagarTests
     <Fact>
     Public Sub Pagar_los_documentos_con_el_cheque_graba_sus_pagos_y_la_diot_y_la_auditoria_lo_marca_registrado()
         Datos("81", "81001", "8101", 1160D, "8102", 580D)
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Cheque(frm, "81", "81001", Paga("1160", "580"))
             Assert.Equal("8101 1,160.00, 8102 580.00", strOfrecidos)
             Assert.Equal("0.00", strFalta)
@@ -114,7 +108,7 @@ Public Class CuentasPorPagarTests
     <Fact>
     Public Sub Pagar_menos_que_el_cheque_se_rehusa_al_grabar()
         Datos("82", "81002", "8201", 1160D, "8202", 580D)
-        Using frm As frmChp_Poliza = Poliza()
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Cheque(frm, "82", "81002", Nothing)
             Assert.False(modBanDoc)
             Assert.Equal("", frm.lblReg.Text)
@@ -132,7 +126,7 @@ Public Class CuentasPorPagarTests
     Public Sub La_cuenta_de_iva_grabada_en_los_parametros_es_la_que_carga_la_poliza()
         Dim datPrm As DataTable = Consulta(modstrcnnBDCxp, "SELECT CxpPrm_CtaIva, CxpPrm_NomIva FROM CxpPrm WHERE CxpPrm_Cve = '0001'")
         Try
-            Using frm As frmChp_Poliza = Poliza()
+            Using frm As frmChp_Poliza = Abre_Poliza()
                 Con_Dialogos(Sub() frm.mniDatGrl.PerformClick(),
                              Sub(frmDlg)
                                  Dim frmDat = TryCast(frmDlg, frmChp_DatGrl), frmPrm = TryCast(frmDlg, frmChp_ManParametrosCxp)
@@ -153,7 +147,7 @@ Public Class CuentasPorPagarTests
             Assert.Equal(1, Consulta(modstrcnnBDCnt, "SELECT * FROM CntSeg WHERE CntSeg_Tipo = 'M' AND CntSeg_Actividad = @p0",
                                      "Modificación: Parámetros de Cuentas por Pagar.").Rows.Count)
             modCtaiva = ""
-            Using frm As frmChp_Poliza = Poliza()
+            Using frm As frmChp_Poliza = Abre_Poliza()
                 Assert.Equal({"8100 0003", "IVA PENDIENTE OCHENTA"}, {modCtaiva, modNomCtaIva})
             End Using
         Finally

@@ -3,8 +3,7 @@ Public Class ModificarPolizaTests
     ' Una póliza cheque grabada por frmChp_Poliza en el banco strBan: PAPELERIA 1,000, LUZ 500 y el banco 1,500.
     Private Function Poliza(ByVal strBan As String) As String
         PolizaTests.Banco(strBan)
-        Using frm As New frmChp_Poliza
-            Con_Dialogos(Sub() frm.Show())
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Dim strClave As String = "CH" & modMesOpe & frm.lblFolio.Text
             Assert.Empty(PolizaTests.Graba_Cheque(frm, strBan))
             Return strClave

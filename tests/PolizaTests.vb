@@ -51,8 +51,7 @@ Public Class PolizaTests
     <Fact>
     Public Sub Solo_grabar_escribe_el_cheque_su_poliza_y_sus_movimientos()
         Banco("11")
-        Using frm As New frmChp_Poliza
-            Con_Dialogos(Sub() frm.Show())
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Dim strFolio As String = frm.lblFolio.Text
             Dim strClave As String = "CH" & modMesOpe & strFolio
 
@@ -75,8 +74,7 @@ Public Class PolizaTests
     <Fact>
     Public Sub Una_cuenta_inexistente_y_una_poliza_descuadrada_se_rehusan()
         Banco("12")
-        Using frm As New frmChp_Poliza
-            Con_Dialogos(Sub() frm.Show())
+        Using frm As frmChp_Poliza = Abre_Poliza()
             Dim lstMsg As List(Of String) = Con_Dialogos(Sub()
                                                              Captura(frm.txtBan, "12")
                                                              Captura(frm.txtDescripcionCheque, "PEDRO LOPEZ")
