@@ -38,6 +38,7 @@ Public Class DataGridTextBoxColumnNoActiveCell
             fldCambiando.SetValue(grd, True)
         Else
             If grd.CurrentCell.RowNumber = -1 Then fldCelda.SetValue(grd, New DataGridCell(0, 0))
+            If grd.CurrentCell.RowNumber >= lst.Count Then fldCelda.SetValue(grd, New DataGridCell(lst.Count - 1, 0))
             fldCambiando.SetValue(grd, False)
         End If
     End Sub

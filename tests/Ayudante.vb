@@ -88,6 +88,11 @@ Public Module Ayudante
         tipo.GetMethod("OnKeyUp", flg).Invoke(ctl, New Object() {New KeyEventArgs(k)})
     End Sub
 
+    ' Un clic en el control, como lo recibe del ratón.
+    Public Sub Clic(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
     ' Escribe el texto en la caja y oprime Enter.
     Public Sub Captura(ByVal txt As Control, ByVal strTexto As String)
         txt.Text = strTexto

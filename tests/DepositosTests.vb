@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Depósitos (frmChp_AltDep): banco 51 en pesos sobre la cuenta 5100 0001; abonos a 5100 0002 y 5100 0003.
 Public Class DepositosTests
 
@@ -118,7 +116,7 @@ Public Class DepositosTests
     ' Clic en el primer renglón del grid y en el botón de borrar.
     Private Sub Borra_Primero(ByVal frm As frmChp_AltDep)
         frm.grdCdx.CurrentRowIndex = 0
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdCdx, {EventArgs.Empty})
+        Clic(frm.grdCdx)
         Assert.True(frm.btnBorrar.Visible)
         frm.btnBorrar.PerformClick()
     End Sub

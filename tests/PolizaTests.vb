@@ -25,21 +25,25 @@ Public Class PolizaTests
         Tecla(frm.txtCc4, Keys.Enter)
     End Sub
 
-    ' Captura un cheque de 1,500.00 a JUAN PEREZ con dos gastos (1,000 y 500) y la línea automática del
-    ' banco, y lo graba con "Solo grabar"; devuelve los mensajes que mostró.
+    ' Captura un cheque de 1,500.00 a JUAN PEREZ con dos gastos (1,000 y 500) y la línea automática del banco.
+    Friend Shared Sub Captura_Cheque(ByVal frm As frmChp_Poliza, ByVal strBan As String)
+        Captura(frm.txtBan, strBan)
+        Captura(frm.txtDescripcionCheque, "JUAN PEREZ")
+        frm.txtRfcBenef.Text = "PEJJ800101AB1"
+        Captura(frm.txtDescPoliza, "PAGO DE GASTOS")
+        Captura(frm.txtImporte, "1500")
+        Cuenta(frm, "6000 0001 0001")
+        Captura(frm.txtConc, "PAPELERIA")
+        Captura(frm.txtDebe, "1000")
+        Cuenta(frm, "6000 0001 0002")
+        Captura(frm.txtConc, "LUZ")
+        Captura(frm.txtDebe, "500")
+    End Sub
+
+    ' El mismo cheque, grabado con "Solo grabar"; devuelve los mensajes que mostró.
     Friend Shared Function Graba_Cheque(ByVal frm As frmChp_Poliza, ByVal strBan As String) As List(Of String)
         Return Con_Dialogos(Sub()
-                                Captura(frm.txtBan, strBan)
-                                Captura(frm.txtDescripcionCheque, "JUAN PEREZ")
-                                frm.txtRfcBenef.Text = "PEJJ800101AB1"
-                                Captura(frm.txtDescPoliza, "PAGO DE GASTOS")
-                                Captura(frm.txtImporte, "1500")
-                                Cuenta(frm, "6000 0001 0001")
-                                Captura(frm.txtConc, "PAPELERIA")
-                                Captura(frm.txtDebe, "1000")
-                                Cuenta(frm, "6000 0001 0002")
-                                Captura(frm.txtConc, "LUZ")
-                                Captura(frm.txtDebe, "500")
+                                Captura_Cheque(frm, strBan)
                                 Boton(frm.tbaPrincipal, 32)
                             End Sub)
     End Function
@@ -94,6 +98,33 @@ Public Class PolizaTests
             Assert.Equal({"La póliza está descuadrada" & vbCr & "Debe cuadrarla para registrarla. "}, lstMsg)
             Assert.Empty(Renglones("SELECT * FROM ChpChe WHERE ChpChe_Ban = '12'"))
         End Using
+    End Sub
+
+    ' Clic en la última línea (la del banco) y en el botón de borrar: la forma sigue, con sus totales, y
+    ' la póliza se completa y se graba.
+    <Fact>
+    Public Sub Borrar_la_ultima_linea_deja_la_poliza_lista_para_completarla()
+        Banco("16")
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Assert.Empty(Con_Dialogos(Sub() Captura_Cheque(frm, "16")))
+            frm.grdCdx.CurrentRowIndex = 2
+            Clic(frm.grdCdx)
+            frm.btnBorrar.PerformClick()
+            frm.Refresh()
+            Assert.Equal({"2", "1,500.00", "0.00"}, {frm.lblReg.Text, frm.lblDebe.Text, frm.lblHaber.Text})
+
+            Assert.Empty(Con_Dialogos(Sub()
+                                          Cuenta(frm, "1102 0001 0016")
+                                          Captura(frm.txtConc, "BANCO")
+                                          Captura(frm.txtDebe, "")
+                                          Captura(frm.txtHaber, "1500")
+                                          frm.Refresh()
+                                      End Sub))
+            Assert.Equal({"3", "1,500.00", "1,500.00"}, {frm.lblReg.Text, frm.lblDebe.Text, frm.lblHaber.Text})
+            Assert.Empty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+        End Using
+        Assert.Equal({"1102 0001 0016|0.00|1500.00"}, Renglones("SELECT CntCdx_Cta, CntCdx_Deb, CntCdx_Hab FROM CntCdx " & _
+            "WHERE CntCdx_Clave LIKE 'CH%' AND CntCdx_Cta = '1102 0001 0016'"))
     End Sub
 
 End Class
