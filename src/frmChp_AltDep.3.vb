@@ -145,6 +145,7 @@ Partial Public Class frmChp_AltDep
                 Else
                     strConc = modClaveConc
                     Leer_Conc()
+                    Me.txtConc.Text = strConc
                     Me.txtConc.Focus()
                 End If
                 Cursor.Current = Cursors.Default
@@ -414,18 +415,20 @@ Partial Public Class frmChp_AltDep
         End If
     End Sub
 
-    ' The old context menu of txtConc (and txtDescPoliza): as Poliza's ConConcMov.
+    ' The old context menu of txtConc and txtDescPoliza: as Poliza's ConConcMov and ConConcPol, it fills
+    ' the box it was opened on.
     Private Sub cmnuConConc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuConConc.Click
+        Dim txtCaja As TextBox = cmnuConc.SourceControl
         Dim frmAux As New frmChp_ConsultaConc
         frmAux.ShowDialog()
         If modClaveConc = "" Then
-            Me.txtConc.Focus()
+            txtCaja.Focus()
         Else
             strConc = modClaveConc
             Leer_Conc()
-            Me.txtConc.Text = strConc
-            Me.txtConc.SelectAll()
-            Me.txtConc.Focus()
+            txtCaja.Text = strConc
+            txtCaja.SelectAll()
+            txtCaja.Focus()
         End If
     End Sub
 

@@ -94,6 +94,9 @@ Partial Public Class frmChp_Poliza
         ' Under Mono a hidden control gets no handle, and a DataGrid without one cannot move its
         ' current row, which grdDoc's loops over the paid documents do.
         grdDoc.Handle.ToString()
+        ' Mono's TextBox shows its own edit menu in preference to a ContextMenuStrip.
+        txtConc.ContextMenu = Nothing
+        txtDescPoliza.ContextMenu = Nothing
 
         Conexion_a_Dot()
 
@@ -216,6 +219,7 @@ Partial Public Class frmChp_Poliza
                 Else
                     strConc = modClaveConc
                     Leer_Conc()
+                    Me.txtConc.Text = strConc
                     Me.txtConc.Focus()
                 End If
                 Cursor.Current = Cursors.Default

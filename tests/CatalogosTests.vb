@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 ' Los catálogos que la póliza consulta y da de alta: bancos, proveedores, conceptos y cuentas.
 ' Claves propias: bancos '61'-'62', proveedores '61001'-'61002', conceptos '61C1'-'61C2', cuentas bajo '6100'.
 Public Class CatalogosTests
@@ -105,6 +107,44 @@ Public Class CatalogosTests
             Assert.Equal("", modClaveConc)
             Con_Dialogos(Sub() frm.ConConcMov.PerformClick(), Elige("aCve", "61C1"))
             Assert.Equal("PAGO DE PAPELERIA", frm.txtConc.Text)
+        End Using
+    End Sub
+
+    ' Consultar conceptos de la barra (botón 18): el concepto elegido queda en el movimiento y se graba con él.
+    <Fact>
+    Public Sub Consultar_conceptos_en_la_barra_lo_escribe_en_el_movimiento_y_se_graba_con_el()
+        PolizaTests.Banco("17")
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCon (CntCon_Clave, CntCon_Des) VALUES ('61C3', 'PAGO DE LUZ')")
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Con_Dialogos(Sub()
+                             Captura(frm.txtBan, "17")
+                             Captura(frm.txtDescripcionCheque, "JUAN PEREZ")
+                             frm.txtRfcBenef.Text = "PEJJ800101AB1"
+                             Captura(frm.txtImporte, "500")
+                             PolizaTests.Cuenta(frm, "6000 0001 0002")
+                         End Sub)
+            Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 18), Elige("aCve", "61C3"))
+            Assert.Equal("PAGO DE LUZ", frm.txtConc.Text)
+            Assert.Empty(Con_Dialogos(Sub()
+                                          Tecla(frm.txtConc, Keys.Enter)
+                                          Captura(frm.txtDebe, "500")
+                                          Boton(frm.tbaPrincipal, 32)
+                                      End Sub))
+        End Using
+        Assert.Equal("PAGO DE LUZ", Consulta(modstrcnnBDCnt, "SELECT CntCdx_Des FROM CntCdx INNER JOIN ChpChe ON CntCdx_Clave = ChpChe_Clave " & _
+            "WHERE ChpChe_Ban = '17' AND CntCdx_Cta = '6000 0001 0002'").Rows(0)(0))
+    End Sub
+
+    ' El menú de conceptos del depósito, abierto sobre el concepto general, llena esa caja y no la del movimiento.
+    <Fact>
+    Public Sub El_menu_de_conceptos_del_deposito_llena_la_caja_sobre_la_que_se_abrio()
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCon (CntCon_Clave, CntCon_Des) VALUES ('61C4', 'DEPOSITO DE VENTAS')")
+        Using frm As New frmChp_AltDep
+            frm.Show()
+            ' El clic derecho sobre la caja abre el menú; Mono anota la caja en src_control (SourceControl).
+            GetType(ContextMenu).GetField("src_control", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm.cmnuConc, frm.txtDescPoliza)
+            Con_Dialogos(Sub() frm.cmnuConConc.PerformClick(), Elige("aCve", "61C4"))
+            Assert.Equal({"DEPOSITO DE VENTAS", ""}, {frm.txtDescPoliza.Text, frm.txtConc.Text})
         End Using
     End Sub
 
