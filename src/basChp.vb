@@ -83,6 +83,7 @@ Public Module basChp
             Carga_Parametros()
         Catch exc As Exception
             MessageBox.Show(exc.Message, "Sistema de Cheques Póliza", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
         Application.EnableVisualStyles()
         Application.Run(New frmChp_Principal)

@@ -75,9 +75,10 @@ Partial Public Class frmChp_DatGrl
                 Try
                     If ValidaCampos() Then
                         Call Grabar_parametros()
-                        ' The global exchange rate takes the formatted text of the box, the same
-                        ' value just written.
+                        ' The global exchange rate and legend take the text of their boxes, the same
+                        ' values just written.
                         modTipCamb = txtTipCam.Text
+                        modLeyenda = txtLeyenda.Text.Trim
 
                         strMsg = ""
                         ' The flags are compared with the snapshot taken at load, so only changes

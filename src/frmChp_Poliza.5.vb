@@ -540,6 +540,11 @@ Partial Public Class frmChp_Poliza
     Private Sub mniDatGrl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mniDatGrl.Click
         Dim frmAux As New frmChp_DatGrl
         frmAux.ShowDialog()
+        ' The legend just saved is shown and printed on this cheque, as Inicializa_cheque does.
+        If Me.chkLeyenda.Checked = True Then
+            Me.lblleyenda.Text = modLeyenda
+            modLeyendaImp = modLeyenda
+        End If
     End Sub
 
     Private Sub mnuGenPolVtaDia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGenPolVtaDia.Click

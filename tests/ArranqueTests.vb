@@ -1,3 +1,7 @@
+Imports System.Collections.Specialized
+Imports System.Configuration
+Imports System.Reflection
+
 Public Class ArranqueTests
 
     <Fact>
@@ -35,6 +39,33 @@ Public Class ArranqueTests
                 Assert.StartsWith("Sistema de Cheques Póliza", lstTextos(0))
             Next
         End Using
+    End Sub
+
+    ' Con el servidor fuera de alcance el arranque muestra el error y termina sin abrir la ventana principal.
+    <Fact>
+    Public Sub Sin_servidor_el_arranque_muestra_el_error_y_termina()
+        Dim colAjustes As NameValueCollection = ConfigurationManager.AppSettings
+        Dim strSvr As String = colAjustes("SvrSql")
+        Dim bolPrincipal As Boolean = False
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As frmChp_Principal In Application.OpenForms.OfType(Of frmChp_Principal).ToList()
+                                     bolPrincipal = True
+                                     frm.Close()
+                                 Next
+                             End Sub
+        GetType(NameObjectCollectionBase).GetProperty("IsReadOnly", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(colAjustes, False)
+        colAjustes("SvrSql") = "127.0.0.1,1"
+        Try
+            tmr.Start()
+            Dim lstTextos As List(Of String) = Con_Dialogos(Sub() Main())
+            Assert.Single(lstTextos)
+            Assert.False(bolPrincipal)
+        Finally
+            tmr.Dispose()
+            colAjustes("SvrSql") = strSvr
+            Inicia()
+        End Try
     End Sub
 
 End Class

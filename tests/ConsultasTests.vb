@@ -62,15 +62,24 @@ Public Class ConsultasTests
         End Using
     End Sub
 
+    ' Datos generales (menú de la caja del banco): la leyenda grabada se ve en el cheque que se escribe y se graba con él.
     <Fact>
-    Public Sub Los_datos_generales_graban_la_leyenda()
-        Inicia()
-        Using frm As New frmChp_DatGrl
-            Assert.Empty(Con_Dialogos(Sub() frm.Show()))
-            frm.txtLeyenda.Text = "NO NEGOCIABLE"
-            Assert.Empty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 2)))
+    Public Sub La_leyenda_grabada_en_los_datos_generales_llega_al_cheque()
+        PolizaTests.Banco("18")
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Con_Dialogos(Sub() frm.mniDatGrl.PerformClick(), Sub(frmDlg)
+                                                                 Dim frmDat As frmChp_DatGrl = frmDlg
+                                                                 frmDat.txtLeyenda.Text = "NO NEGOCIABLE"
+                                                                 frmDat.BeginInvoke(Sub()
+                                                                                        Boton(frmDat.tbaPrincipal, 2)
+                                                                                        frmDat.Close()
+                                                                                    End Sub)
+                                                             End Sub)
+            Assert.Equal("NO NEGOCIABLE", frm.lblleyenda.Text)
+            Assert.Empty(PolizaTests.Graba_Cheque(frm, "18"))
         End Using
         Assert.Equal("NO NEGOCIABLE", Consulta(modstrcnnBDCnt, "SELECT CntPrm_Leyenda FROM CntPrm WHERE CntPrm_Cve = '0001'").Rows(0)(0))
+        Assert.Equal("NO NEGOCIABLE", Consulta(modstrcnnBDCnt, "SELECT ChpChe_Leyenda FROM ChpChe WHERE ChpChe_Ban = '18'").Rows(0)(0))
     End Sub
 
 End Class
