@@ -276,14 +276,17 @@ Partial Public Class frmChp_ConsultarAudCxp
                             "'-' AS aCnt " & _
                         "FROM CxpCdx " & _
                             "INNER JOIN CxpTip ON CxpCdx.CxpCdx_Tip = CxpTip.CxpTip_Tip " & _
+                        "WHERE CxpCdx.CxpCdx_Pol = @Pol " & _
                         "ORDER BY " & _
                             "CxpCdx.CxpCdx_Fec, " & _
                             "CxpCdx.CxpCdx_Doc, " & _
                             "CxpCdx.CxpCdx_Num"
             cmdDoc = New SqlCommand(strDoc, cnnBDOpeDoc)
+            cmdDoc.Parameters.AddWithValue("@Pol", strCvePol)
             dapDoc.SelectCommand = New SqlCommand(strDoc, cnnBDOpeDoc)
             darDoc = cmdDoc.ExecuteReader()
-            ' Any returned row marks the cheque as found in payables; none of its fields are read.
+            ' A payment that carries this cheque's key marks it as found in payables; none of its
+            ' fields are read.
             If darDoc.HasRows Then
                 If darDoc.Read Then
                     bolExisteDoc = True

@@ -104,6 +104,29 @@ Public Class CuentasPorPagarTests
         End Using
     End Sub
 
+    ' La auditoría busca los pagos de cada cheque: el que pagó un documento queda registrado y el otro no.
+    <Fact>
+    Public Sub La_auditoria_marca_registrado_solo_el_cheque_con_pagos()
+        For Each strPol As String In {"CH83000001", "CH83000002"}
+            Ejecuta(modstrcnnBDCnt, "INSERT INTO ChpChe VALUES (@p0, @p1, @p2, '83', 'BANCO', '83001', 'PROVEEDOR AUDITADO', 100, '0', 'PAGO', '', '0')",
+                    strPol, Right(strPol, 6), Today)
+        Next
+        Ejecuta(modstrcnnBDCxp, "INSERT INTO CxpCdx (CxpCdx_Cve, CxpCdx_Doc, CxpCdx_Num, CxpCdx_Prv, CxpCdx_Nom, CxpCdx_Nat, CxpCdx_Deb, " & _
+            "CxpCdx_Fec, CxpCdx_Ven, CxpCdx_Tca, CxpCdx_Tip, CxpCdx_Pol) VALUES ('83001830101', '8301', '01', '83001', 'PROVEEDOR AUDITADO', '1', " & _
+            "100, @p0, @p0, 1, '021', 'CH83000001')", Today)
+        Using frmAud As New frmChp_ConsultarAudCxp
+            Con_Dialogos(Sub() frmAud.Show())
+            Con_Dialogos(Sub() Boton(frmAud.tbaPrincipal, 8))
+            frmAud.txtNombre.Text = "PROVEEDOR AUDITADO"
+            Dim lstClaves As New List(Of String())
+            For Each intFiltro As Integer In {1, 2} ' Registrados, No registrados
+                frmAud.cmbAudCxp.SelectedIndex = intFiltro
+                lstClaves.Add(CType(frmAud.grdBan.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("aCve").ToString.Trim).ToArray)
+            Next
+            Assert.Equal({({"CH83000001"}), ({"CH83000002"})}, lstClaves)
+        End Using
+    End Sub
+
     ' Cerrar los documentos sin aceptar no registra movimientos; pagar menos que el cheque se rehúsa al grabar.
     <Fact>
     Public Sub Pagar_menos_que_el_cheque_se_rehusa_al_grabar()
