@@ -72,6 +72,9 @@ Public Class frmChp_ConsultaPol
         'Para exhibir el logo
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
+        ' Mono paints a DataGrid's rows with the grid's own ForeColor, .NET with its table style's.
+        grdPol.ForeColor = DataGridTableStyle2.ForeColor
+        grdCdx.ForeColor = DataGridTableStyle1.ForeColor
         'Valores iniciales
         modClavePol = ""
         Exhibe_grid()
@@ -243,6 +246,12 @@ Public Class frmChp_ConsultaPol
                     End If
                     claImpTxt.Clase_ConvierteImporteAtexto()
                     modImporteTexto = claImpTxt.Clase_StrImporte
+                    ' The ending is added as frmChp_Poliza adds it to the print.
+                    If strMon = "0" Then
+                        modImporteTexto = modImporteTexto & " M.N.)"
+                    Else
+                        modImporteTexto = modImporteTexto & " DLLS)"
+                    End If
                     '
                     Try
                         modConceptoPoliza = darPolChe.GetString(9).Trim

@@ -118,7 +118,7 @@ Public Class ReportesTests
             Assert.Equal({TITULO}, Imprime(Sub() Boton(frm.tbaPrincipal, 6)))
         End Using
         Assert.IsType(Of Cheque002)(rpt)
-        Assert.Equal("Cheque002.rpt" & vbCrLf & "Importe: 1,234.50" & vbCrLf & "ImporteTexto: (MIL DOSCIENTOS TREINTA Y CUATRO PESOS 50/100" & vbCrLf &
+        Assert.Equal("Cheque002.rpt" & vbCrLf & "Importe: 1,234.50" & vbCrLf & "ImporteTexto: (MIL DOSCIENTOS TREINTA Y CUATRO PESOS 50/100 M.N.)" & vbCrLf &
                      "Leyenda: NO NEGOCIABLE" & vbCrLf & "PagueseA: PAGUESE REIMPRESION" & vbCrLf & "ConceptoPoliza: CONCEPTO 760002" & vbCrLf &
                      "Folio: 760002", strTexto)
         Assert.Equal({strClave, strClave}, Claves())
