@@ -34,11 +34,19 @@ Partial Public Class frmChp_ConsultarDocs
         End If
     End Sub
 
-    ' Enter asigna el pago al documento del renglón actual y pasa al siguiente.
+    ' Enter asigna el pago al documento del renglón actual y pasa al siguiente; con "No permitir pagos mayores
+    ' al documento" (posición 11 de modVecCnt) un pago mayor al saldo se rehúsa y queda el anterior.
     Private Sub txtPago_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPago.KeyDown
         If e.KeyCode = Keys.Enter And davDoc.Count > 0 Then
+            If Mid(modVecCnt, 11, 1) = "1" And CDec(Val(txtPago.Text)) > davDoc(grdDoc.CurrentRowIndex)("aSal") Then
+                MessageBox.Show("El pago es mayor al saldo del documento", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                txtPago.Text = Format(davDoc(grdDoc.CurrentRowIndex)("aPago"), "0.00")
+                Exit Sub
+            End If
             davDoc(grdDoc.CurrentRowIndex)("aPago") = CDec(Val(txtPago.Text))
             Calcula_Falta()
+            ' El grid vuelve a pintar el pago: el de Mono no lo hace mientras el renglón sigue siendo el actual.
+            grdDoc.Invalidate()
             If grdDoc.CurrentRowIndex < davDoc.Count - 1 Then
                 grdDoc.CurrentRowIndex = grdDoc.CurrentRowIndex + 1
             Else

@@ -171,6 +171,15 @@ Partial Public Class frmChp_Poliza
                                     End If
                                 Else
                                     'Un cargo por poliza = tot_imp+tot_iva
+                                    ' Leer_Iva reads the paid document's voucher and total, which Leer_Doc gives the
+                                    ' per-document branch; here they come from the same vwDoc row in modDavDoc.
+                                    For Each drvDoc As DataRowView In modDavDoc
+                                        If drvDoc("aPago") > 0 Then
+                                            strPolX = drvDoc("aPol").ToString.Trim
+                                            decImpX = drvDoc("aImp")
+                                            Exit For
+                                        End If
+                                    Next
                                     Leer_Iva()
                                     decTotDoc = decImpX
                                     If decTotDoc > 0 Then

@@ -793,7 +793,8 @@ Partial Public Class frmChp_Poliza
         End If
 
 
-        If modStaCnxDot = "1" Then
+        ' DIOT rows are written for the documents a supplier's cheque paid, the same ones Grabar_Cxp writes.
+        If modStaCnxDot = "1" And staCnxCxp = "1" And intPrv <> 0 Then
             ' DIOT is recorded only when the 12th flag in modVecCnt is "1".
             If Mid(modVecCnt, 12, 1) = "1" Then
                 Grabar_Diot()
@@ -838,7 +839,7 @@ Partial Public Class frmChp_Poliza
             End If
         End If
 
-        If modStaCnxDot = "1" Then
+        If modStaCnxDot = "1" And staCnxCxp = "1" And intPrv <> 0 Then
             If Mid(modVecCnt, 12, 1) = "1" Then
                 Grabar_Diot()
             End If

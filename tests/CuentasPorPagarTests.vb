@@ -71,6 +71,21 @@ Public Class CuentasPorPagarTests
                End Sub
     End Function
 
+    ' Un cheque de 100.00 sin proveedor: un cargo a 8100 0002 y el abono automático al banco; lo graba.
+    Private Function Cheque_Sin_Proveedor(ByVal frm As frmChp_Poliza, ByVal strBan As String) As List(Of String)
+        Return Con_Dialogos(Sub()
+                                Captura(frm.txtBan, strBan)
+                                Captura(frm.txtDescripcionCheque, "GASTO SIN PROVEEDOR")
+                                frm.txtRfcBenef.Text = "XAXX010101000"
+                                Captura(frm.txtImporte, "100")
+                                frm.txtCc1.Text = "8100" : frm.txtCc2.Text = "0002"
+                                Tecla(frm.txtCc3, Keys.Enter)
+                                Captura(frm.txtConc, "GASTO")
+                                Captura(frm.txtDebe, "100")
+                                Boton(frm.tbaPrincipal, 32)
+                            End Sub)
+    End Function
+
     <Fact>
     Public Sub Pagar_los_documentos_con_el_cheque_graba_sus_pagos_y_la_diot_y_la_auditoria_lo_marca_registrado()
         Datos("81", "81001", "8101", 1160D, "8102", 580D)
@@ -101,6 +116,83 @@ Public Class CuentasPorPagarTests
             frmAud.cmbAudCxp.SelectedIndex = 1 ' Registrados
             Dim dav As DataView = frmAud.grdBan.DataSource
             Assert.Contains(strPol, dav.Cast(Of DataRowView).Select(Function(r) r("aCve").ToString.Trim))
+        End Using
+    End Sub
+
+    ' Con la DIOT encendida, un cheque sin documentos se graba sin renglones de la DIOT: recién arrancado el programa
+    ' y después del cheque de un proveedor, cuyos renglones no se repiten.
+    <Fact>
+    Public Sub Con_la_diot_un_cheque_sin_documentos_no_escribe_renglones()
+        Datos("84", "81004", "8401", 1740D)
+        modDavDoc = Nothing
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Assert.Empty(Cheque_Sin_Proveedor(frm, "84"))
+        End Using
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Cheque(frm, "84", "81004", Paga("1740"))
+            Assert.Empty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+        End Using
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Assert.Empty(Cheque_Sin_Proveedor(frm, "84"))
+        End Using
+        Dim lstRenglones As New List(Of String)
+        For Each drwChe As DataRow In Consulta(modstrcnnBDCnt, "SELECT ChpChe_Clave, ChpChe_Prv FROM ChpChe WHERE ChpChe_Ban = '84' ORDER BY ChpChe_Clave").Rows
+            lstRenglones.Add(drwChe(1) & ": " & String.Join(" ", Consulta(modstrcnnBDDot, "SELECT DotDoc_Cve FROM DotDoc WHERE DotDoc_Pol = @p0", drwChe(0)) _
+                .Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+        Next
+        Assert.Equal({"0: ", "81004: 1810048401", "0: "}, lstRenglones)
+    End Sub
+
+    ' Un solo par de IVA por póliza (CxpPrm_VecCxp: posición 8 "1", 13 "0"): el IVA del documento pagado, leído de su póliza.
+    <Fact>
+    Public Sub Con_un_iva_por_poliza_el_pago_lleva_un_par_de_iva()
+        Datos("85", "81005", "8501", 1740D)
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCdx (CntCdx_Clave, CntCdx_Cta, CntCdx_Deb) VALUES ('CP85000001', '8100 0005', 240)")
+        Ejecuta(modstrcnnBDCxp, "UPDATE CxpCdx SET CxpCdx_Pol = 'CP85000001' WHERE CxpCdx_Prv = '81005'")
+        Dim datPrm As DataTable = Consulta(modstrcnnBDCxp, "SELECT CxpPrm_VecCxp, CxpPrm_CtaIva, CxpPrm_NomIva, CxpPrm_CtaIva2, CxpPrm_NomIva2 FROM CxpPrm WHERE CxpPrm_Cve = '0001'")
+        Dim strVecCxp As String = datPrm.Rows(0)(0)
+        Mid(strVecCxp, 8, 1) = "1"
+        Mid(strVecCxp, 13, 1) = "0"
+        Ejecuta(modstrcnnBDCxp, "UPDATE CxpPrm SET CxpPrm_VecCxp = @p0, CxpPrm_CtaIva = '8100 0005', CxpPrm_NomIva = 'IVA PENDIENTE', " & _
+            "CxpPrm_CtaIva2 = '8100 0006', CxpPrm_NomIva2 = 'IVA PAGADO' WHERE CxpPrm_Cve = '0001'", strVecCxp)
+        Try
+            Using frm As frmChp_Poliza = Abre_Poliza()
+                Cheque(frm, "85", "81005", Paga("1740"))
+                Assert.Equal({"8100 0006 240 0", "8100 0005 0 240"},
+                             frm.davCdx.Cast(Of DataRowView).Where(Function(r) r("aCta").ToString.StartsWith("8100 000") AndAlso r("aCta") > "8100 0004") _
+                             .Select(Function(r) String.Join(" ", r("aCta"), CDec(r("aDeb")).ToString("0"), CDec(r("aHab")).ToString("0"))))
+            End Using
+        Finally
+            Ejecuta(modstrcnnBDCxp, "UPDATE CxpPrm SET CxpPrm_VecCxp = @p0, CxpPrm_CtaIva = @p1, CxpPrm_NomIva = @p2, CxpPrm_CtaIva2 = @p3, " & _
+                "CxpPrm_NomIva2 = @p4 WHERE CxpPrm_Cve = '0001'", datPrm.Rows(0).ItemArray)
+        End Try
+    End Sub
+
+    ' "No permitir pagos mayores al documento" (CntPrm_VecCnt posición 11): un pago mayor al saldo se rehúsa y el
+    ' documento conserva su pago.
+    <Fact>
+    Public Sub Con_la_bandera_un_pago_mayor_al_saldo_se_rehusa()
+        Datos("86", "81006", "8601", 1160D)
+        Dim strVec As String = modVecCnt
+        Mid(strVec, 11, 1) = "1"
+        Vector(strVec)
+        Dim strPago As String = Nothing
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            frm.txtBan.Text = "86"
+            frm.txtProveedor.Text = "81006"
+            Dim lstTextos = Con_Dialogos(Sub() Captura(frm.txtImporte, "1500"),
+                                         Sub(frmDlg)
+                                             Dim frmDoc = TryCast(frmDlg, frmChp_ConsultarDocs)
+                                             If frmDoc Is Nothing Then frmDlg.Close() : Return
+                                             frmDoc.BeginInvoke(Sub()
+                                                                    frmDoc.grdDoc.CurrentRowIndex = 0
+                                                                    Captura(frmDoc.txtPago, "1500")
+                                                                    strPago = frmDoc.txtPago.Text & " " & CType(frmDoc.grdDoc.DataSource, DataView)(0)("aPago")
+                                                                    frmDoc.Close()
+                                                                End Sub)
+                                         End Sub)
+            Assert.Contains("El pago es mayor al saldo del documento", lstTextos)
+            Assert.Equal("0.00 0", strPago)
         End Using
     End Sub
 
