@@ -1,4 +1,3 @@
-Imports System.Collections.Specialized
 Imports System.Configuration
 Imports System.Reflection
 
@@ -44,8 +43,13 @@ Public Class ArranqueTests
     ' Con el servidor fuera de alcance el arranque muestra el error y termina sin abrir la ventana principal.
     <Fact>
     Public Sub Sin_servidor_el_arranque_muestra_el_error_y_termina()
-        Dim colAjustes As NameValueCollection = ConfigurationManager.AppSettings
-        Dim strSvr As String = colAjustes("SvrSql")
+        ' La configuración que Mono lee una vez del archivo (ClientConfigurationSystem.cfg) apunta a un puerto cerrado.
+        Dim flg As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance
+        ConfigurationManager.AppSettings.Get("SvrSql")
+        Dim objSistema As Object = GetType(ConfigurationManager).GetField("configSystem", flg).GetValue(Nothing)
+        Dim kvSvr As KeyValueConfigurationElement = objSistema.GetType().GetField("cfg", flg).GetValue(objSistema) _
+            .GetSection("appSettings").Settings("SvrSql")
+        Dim strSvr As String = kvSvr.Value
         Dim bolPrincipal As Boolean = False
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
@@ -54,16 +58,14 @@ Public Class ArranqueTests
                                      frm.Close()
                                  Next
                              End Sub
-        GetType(NameObjectCollectionBase).GetProperty("IsReadOnly", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(colAjustes, False)
-        colAjustes("SvrSql") = "127.0.0.1,1"
+        kvSvr.Value = "127.0.0.1,1"
         Try
             tmr.Start()
-            Dim lstTextos As List(Of String) = Con_Dialogos(Sub() Main())
-            Assert.Single(lstTextos)
+            Assert.Single(Con_Dialogos(Sub() Main()))
             Assert.False(bolPrincipal)
         Finally
             tmr.Dispose()
-            colAjustes("SvrSql") = strSvr
+            kvSvr.Value = strSvr
             Inicia()
         End Try
     End Sub
