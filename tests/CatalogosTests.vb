@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ' Los catálogos que la póliza consulta y da de alta: bancos, proveedores, conceptos y cuentas.
-' Claves propias: bancos '61'-'62', proveedores '61001'-'61002', conceptos '61C1'-'61C2', cuentas bajo '6100'.
+' Claves propias: bancos '61'-'62', proveedores '61001'-'61002', conceptos '61C1'-'61C4', cuentas bajo '6100'.
 Public Class CatalogosTests
 
     Public Sub New()

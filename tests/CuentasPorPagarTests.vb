@@ -1,5 +1,5 @@
 ' La interfase a Cuentas por Pagar: pagar con el cheque los documentos del proveedor, y sus parámetros.
-' Claves propias: bancos '81'-'82', proveedores '81001'-'81002', cuentas bajo '8100'.
+' Claves propias: bancos '81'-'86', proveedores '81001'-'81006' y '83001', cuentas bajo '8100'.
 Public Class CuentasPorPagarTests
     Implements IDisposable
 
@@ -159,7 +159,7 @@ Public Class CuentasPorPagarTests
             Using frm As frmChp_Poliza = Abre_Poliza()
                 Cheque(frm, "85", "81005", Paga("1740"))
                 Assert.Equal({"8100 0006 240 0", "8100 0005 0 240"},
-                             frm.davCdx.Cast(Of DataRowView).Where(Function(r) r("aCta").ToString.StartsWith("8100 000") AndAlso r("aCta") > "8100 0004") _
+                             frm.davCdx.Cast(Of DataRowView).Where(Function(r) {"8100 0005", "8100 0006"}.Contains(r("aCta").ToString.Trim)) _
                              .Select(Function(r) String.Join(" ", r("aCta"), CDec(r("aDeb")).ToString("0"), CDec(r("aHab")).ToString("0"))))
             End Using
         Finally
