@@ -67,7 +67,6 @@ Partial Public Class frmChp_AltDep
         Inicializa_cheque()
         Asigna_PolizaCH()
         Activar_cuenta(False)
-        chkPoliza.Checked = True
         tbaPrincipal.Buttons(34).Enabled = False
         strRef = ""
         Me.txtBan.Focus()
@@ -521,7 +520,12 @@ Partial Public Class frmChp_AltDep
                     txtImporte.Focus()
                 End If
             Else
-                txtImporte.Text = Format(CDec(txtImporte.Text), "#,##0.00")
+                Try
+                    txtImporte.Text = Format(CDec(txtImporte.Text), "#,##0.00")
+                Catch ex As Exception
+                    MessageBox.Show("Importe " & txtImporte.Text & " inválido. ", "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                    txtImporte.Text = "" : txtImporte.Focus() : Exit Sub
+                End Try
                 decImporte = CDec(txtImporte.Text)
                 decImporte = Math.Round(decImporte, 2)
                 claImpTxt.Clase_DblImporte = decImporte
@@ -730,6 +734,11 @@ Partial Public Class frmChp_AltDep
         g = Graphics.FromImage(imgRotated)
         ReDim Preserve corners(2)
         g.DrawImage(imgOriginal, corners)
+        ' The drawing objects and the frame it replaces are released; the first frame is the logo
+        ' itself, which PicLogoF still shows.
+        g.Dispose()
+        imgOriginal.Dispose()
+        If Not PicLogo.Image Is Nothing And Not PicLogo.Image Is PicLogoF.Image Then PicLogo.Image.Dispose()
         PicLogo.Image = imgRotated
         If intIr > 360 Then
             Timer1.Enabled = False

@@ -532,7 +532,7 @@ Partial Public Class frmChp_AltDep
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If Not darPrv Is Nothing Then darPrv.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

@@ -171,7 +171,7 @@ Partial Public Class frmChp_AltDep
         Finally
             cmdConPol.Dispose()
             dapConPol.Dispose()
-            darConPol.Close()
+            If Not darConPol Is Nothing Then darConPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -193,7 +193,7 @@ Partial Public Class frmChp_AltDep
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
-            darNivInf.Close()
+            If Not darNivInf Is Nothing Then darNivInf.Close()
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()
         End Try
@@ -221,7 +221,7 @@ Partial Public Class frmChp_AltDep
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If Not darCuenta Is Nothing Then darCuenta.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -252,7 +252,7 @@ Partial Public Class frmChp_AltDep
         Finally
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
-            darTipPol.Close()
+            If Not darTipPol Is Nothing Then darTipPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -621,7 +621,7 @@ Partial Public Class frmChp_AltDep
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If Not darBan Is Nothing Then darBan.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -696,7 +696,7 @@ Partial Public Class frmChp_AltDep
         Try
             Selecciona_strIncFolio()
             Genera_folio()
-            lblFolio.Text = StrDup(6 - Len(intFol.ToString.Trim), "0") & intFol.ToString.Trim
+            lblFolio.Text = StrDup(6 - Len(intFolio.ToString.Trim), "0") & intFolio.ToString.Trim
             strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd").ToString
             lblMes.Text = StrDup(2 - Len(lblMes.Text.Trim), "0") & lblMes.Text.Trim
             strClavePol = txtTip.Text + lblMes.Text + lblFolio.Text
@@ -757,7 +757,8 @@ Partial Public Class frmChp_AltDep
             cmdFolio = New System.Data.SqlClient.SqlCommand(strIncFolio, cnnBDCntfolio)
             intFolio = cmdFolio.ExecuteScalar()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            ' Grabar_poliza shows the error and saves no voucher without its folio.
+            Throw
         Finally
             cmdFolio.Dispose()
             cnnBDCntfolio.Close()
@@ -806,7 +807,8 @@ Partial Public Class frmChp_AltDep
             cmdDatos = New SqlCommand(strDatos, cnnBDCnt)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The caller shows the error and skips what rests on this row: its log entry and its lines.
+            Throw New Exception("Error al actualizar datos: " & ex.Message, ex)
         Finally
             cmdDatos.Dispose()
             cnnBDCnt.Close()
@@ -819,7 +821,7 @@ Partial Public Class frmChp_AltDep
         cnnBDCnt.Open()
         For intI = 0 To davCdx.Count - 1
             Try
-                strCtaContab = davCdx.Item(grdCdx.CurrentRowIndex()).Item("aCta")
+                strCtaContab = davCdx.Item(intI).Item("aCta")
                 Leer_CtaContab2()
                 If bolExisteCnt = False Then
                     MessageBox.Show("No existe la cuenta contable " & strCtaContab.Trim, "Error en datos...", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -898,7 +900,7 @@ Partial Public Class frmChp_AltDep
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If Not darCuenta Is Nothing Then darCuenta.Close()
         End Try
     End Sub
 
@@ -1276,6 +1278,8 @@ Partial Public Class frmChp_AltDep
             End If
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' No lines are registered from a view this query did not fill.
+            Exit Sub
         Finally
             dapPolPro.Dispose()
             dasPolPro.Dispose()
@@ -1300,6 +1304,8 @@ Partial Public Class frmChp_AltDep
             End If
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' No lines are registered from a view this query did not fill.
+            Exit Sub
         Finally
             dapPolCdx.Dispose()
             dasPolCdx.Dispose()

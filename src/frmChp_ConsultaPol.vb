@@ -157,7 +157,7 @@ Public Class frmChp_ConsultaPol
                                     & Mid(modPagueseA, 1, 100)
                         Registra_seguridad()
                     Catch eError As Exception
-                        'No-hay 
+                        MessageBox.Show(eError.Message.ToString)
                     End Try
                 Else
                     MessageBox.Show("Debe seleccionar la póliza a imprimir ", "Status", _
@@ -168,14 +168,16 @@ Public Class frmChp_ConsultaPol
     End Sub
     Private Sub Leer_PolizaCheque()
         Try
+            ' A voucher with no cheque row prints these empty, not the cheque printed before.
+            modLeyendaImp = "" : modPagueseA = "" : modForCheque = "000" : modFolio = "" : modFecImp = ""
+            modImporte = "0" : modImporteTexto = "" : modConceptoPoliza = ""
             cnnBDCntPolChe.ConnectionString = modstrcnnBDCnt
             cnnBDCntPolChe.Open()
             'SELECT command
             strPolChe = "SELECT * FROM ChpChe WHERE ChpChe_Clave = @Clave"
             cmdPolChe = New SqlCommand(strPolChe, _
                         cnnBDCntPolChe)
-            ' A blank key becomes DBNull, which matches no row. The mod values then keep whatever
-            ' they held before.
+            ' A blank key becomes DBNull, which matches no row, and the mod values stay empty.
             cmdPolChe.Parameters.AddWithValue("@Clave", PreparaPar(modClavePol))
             dapPolChe.SelectCommand = New SqlCommand(strPolChe, _
                         cnnBDCntPolChe)
@@ -265,7 +267,7 @@ Public Class frmChp_ConsultaPol
         Finally
             cmdPolChe.Dispose()
             dapPolChe.Dispose()
-            darPolChe.Close()
+            If Not darPolChe Is Nothing Then darPolChe.Close()
             cnnBDCntPolChe.Close()
             cnnBDCntPolChe.Dispose()
         End Try
@@ -295,7 +297,7 @@ Public Class frmChp_ConsultaPol
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If Not darBan Is Nothing Then darBan.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

@@ -115,6 +115,7 @@ Public Class frmChp_ConsultarAudCnt
                 Procesa_grid()
                 tbaPrincipal.Buttons(2).Enabled = True
                 tbaPrincipal.Buttons(6).Enabled = True
+                If modCatCta <> 1 Then tbaPrincipal.Buttons(4).Enabled = True
                 tbaPrincipal.Buttons(8).Enabled = False
                 cmbAudCxp.Enabled = True
                 fraFec.Enabled = True
@@ -192,14 +193,15 @@ Public Class frmChp_ConsultarAudCnt
     Private Sub Carga_Subtotal()
 
         If davBan.Count > 0 Then
-            intMax = davBan.Count
+            ' Every row of the table is audited, also those the date filter hides.
+            intMax = dasBan.Tables("grdBan").Rows.Count
             Parametros_ProgressBar()
 
             ' A single connection serves every Leer_PolCnt call in the loop, so each reader must
             ' be closed before the next row is checked.
             cnnBDCntPol.ConnectionString = modstrcnnBDCnt
             cnnBDCntPol.Open()
-            For intI = 0 To davBan.Count - 1
+            For intI = 0 To dasBan.Tables("grdBan").Rows.Count - 1
                 PBar1.PerformStep()
 
                 Try
@@ -266,7 +268,7 @@ Public Class frmChp_ConsultarAudCnt
             cmdPol.Dispose()
             dapPol.Dispose()
             ' The reader is closed on every path because the next row reuses the same connection.
-            darPol.Close()
+            If Not darPol Is Nothing Then darPol.Close()
         End Try
 
     End Sub
@@ -427,6 +429,7 @@ Public Class frmChp_ConsultarAudCnt
             ' Exit Sub inside Try still runs the Finally block, so the connection is closed.
             Exit Sub
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         Finally
             cmdCnt.Dispose()
             cnnBDCntFec.Close()
@@ -635,7 +638,6 @@ SalirWhile:
             End If
 
             Cursor.Current = Cursors.Default
-            PBar1.Dispose()
         End If
 
     End Sub

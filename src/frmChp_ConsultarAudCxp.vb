@@ -116,6 +116,7 @@ Partial Public Class frmChp_ConsultarAudCxp
                     strActividad = "Reporte: Cheques Emitidos."
                     Registra_seguridad()
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString)
                 End Try
                 System.Windows.Forms.Cursor.Current = Cursors.Default
             Case 8 'Auditar
@@ -203,13 +204,12 @@ Partial Public Class frmChp_ConsultarAudCxp
 #Region "Proc Propios"
     Private Sub Carga_Subtotal()
         If davBan.Count > 0 Then
-            intMax = davBan.Count
+            intMax = dasBan.Tables("grdBan").Rows.Count
             Parametros_ProgressBar()
             cnnBDOpeDoc.ConnectionString = modstrcnnBDCxp
             cnnBDOpeDoc.Open()
-            ' The loop is bounded by the view count but takes rows from the table by position.
-            ' When Auditar runs, the only filter is the full date range set by Limite_Fechas.
-            For intI = 0 To davBan.Count - 1
+            ' Every row of the table is audited by position, also those the date filter hides.
+            For intI = 0 To dasBan.Tables("grdBan").Rows.Count - 1
                 PBar1.PerformStep()
                 Try
                     dr1 = dasBan.Tables("grdBan").Rows(intI)
@@ -300,7 +300,7 @@ Partial Public Class frmChp_ConsultarAudCxp
             ' The same open connection serves every row, and a SqlConnection allows one open
             ' reader at a time by default. The reader must be closed here before the next row's
             ' lookup.
-            darDoc.Close()
+            If Not darDoc Is Nothing Then darDoc.Close()
         End Try
     End Sub
     Private Sub Procesa_grid()
@@ -458,6 +458,7 @@ Partial Public Class frmChp_ConsultarAudCxp
             modFec1 = dtpFecha1.Text
             modFec2 = dtpFecha2.Text
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         Finally
             cmdCnt.Dispose()
             cnnBDCntFec.Close()

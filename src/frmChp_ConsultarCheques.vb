@@ -369,7 +369,7 @@ Public Class frmChp_ConsultarCheques
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If Not darBan Is Nothing Then darBan.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

@@ -108,6 +108,7 @@ Partial Public Class frmChp_DatGrl
                         Me.Close()
                     End If
                 Catch exc As Exception
+                    MessageBox.Show(exc.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Case 4 'Parámetros Catálogo CxP
                 Cursor.Current = Cursors.WaitCursor
@@ -120,9 +121,8 @@ Partial Public Class frmChp_DatGrl
     Private Sub txtTipCam_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTipCam.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             With txtTipCam
-                ' Val returns 0 for text that is not numeric, so empty, zero, leading-space or
-                ' non-numeric input all become 1.
-                If Len(.Text) = 0 Or Val(.Text) = 0 Or Mid(.Text, 1, 1) = " " Then
+                ' Empty, zero, leading-space or non-numeric input (such as "1.2.3") all become 1.
+                If Len(.Text) = 0 Or Val(.Text) = 0 Or Mid(.Text, 1, 1) = " " Or Not IsNumeric(.Text) Then
                     .Text = "1"
                 End If
 
@@ -298,7 +298,7 @@ Partial Public Class frmChp_DatGrl
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If Not darCnt Is Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

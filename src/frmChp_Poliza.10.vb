@@ -187,7 +187,8 @@ Partial Public Class frmChp_Poliza
             cmdFolio = New System.Data.SqlClient.SqlCommand(strIncFolio, cnnBDCntfolio)
             intFolio = cmdFolio.ExecuteScalar()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            ' Grabar_poliza shows the error and saves no voucher without its folio.
+            Throw
         Finally
             cmdFolio.Dispose()
             cnnBDCntfolio.Close()
@@ -202,7 +203,8 @@ Partial Public Class frmChp_Poliza
             cmdFolio2 = New System.Data.SqlClient.SqlCommand(strIncFolio2, cnnBDCntfolio2)
             intFolio2 = cmdFolio2.ExecuteScalar()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            ' Grabar_cheque shows the error and saves no cheque without its folio.
+            Throw
         Finally
             cmdFolio2.Dispose()
             cnnBDCntfolio2.Close()
@@ -300,7 +302,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdPol.Dispose()
             dapPol.Dispose()
-            darPol.Close()
+            If Not darPol Is Nothing Then darPol.Close()
             cnnBDCntPol.Close()
             cnnBDCntPol.Dispose()
         End Try
@@ -313,7 +315,8 @@ Partial Public Class frmChp_Poliza
             cmdDatos = New SqlCommand(strDatos, cnnBDCnt)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The caller shows the error and skips what rests on this row: its log entry and its lines.
+            Throw New Exception("Error al actualizar datos: " & ex.Message, ex)
         Finally
             cmdDatos.Dispose()
             cnnBDCnt.Close()
@@ -475,7 +478,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If Not darDoc Is Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
         End Try

@@ -45,7 +45,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If Not darCnt Is Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -91,7 +91,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If Not darCnt Is Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -327,6 +327,11 @@ Partial Public Class frmChp_Poliza
         ReDim Preserve corners(2)
         ' Draw the result onto the output image.
         g.DrawImage(imgOriginal, corners)
+        ' The drawing objects and the frame it replaces are released; the first frame is the logo
+        ' itself, which PicLogoF still shows.
+        g.Dispose()
+        imgOriginal.Dispose()
+        If Not PicLogo.Image Is Nothing And Not PicLogo.Image Is PicLogoF.Image Then PicLogo.Image.Dispose()
         PicLogo.Image = imgRotated
         If intIr > 360 Then
             Timer1.Enabled = False
@@ -440,8 +445,8 @@ Partial Public Class frmChp_Poliza
 
     ''' <summary>
     ''' This uses grdDoc.CurrentRowIndex as the row cursor and moves it by one each pass. The loop
-    ''' counter only limits how many rows are read. When a column fails to read, the value from the
-    ''' previous row is kept.
+    ''' counter only limits how many rows are read. When the key fails to read, it is left empty, so
+    ''' the previous row's document is not read again for this one.
     ''' </summary>
     Private Sub Grabar_Diot()
         strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd").ToString
@@ -457,6 +462,7 @@ Partial Public Class frmChp_Poliza
                         strClave = "0" & Mid(strClave, 1, Len(strClave.Trim) - 2)
                     End If
                 Catch ex As Exception
+                    strClave = ""
                 End Try
                 Try
                     strDoc = modDavDoc(grdDoc.CurrentRowIndex)("aDoc")

@@ -264,7 +264,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdDocFac.Dispose()
             dapDocFac.Dispose()
-            darDocFac.Close()
+            If Not darDocFac Is Nothing Then darDocFac.Close()
 
             cnnBDDotDocFac.Close()
             cnnBDDotDocFac.Dispose()
@@ -327,11 +327,11 @@ Partial Public Class frmChp_Poliza
             End If
             Calcular_Totales()
         Else
-            ' decPivaPrv is a String field, so under Option Strict Off each Case converts it to a
-            ' number for the comparison. A value of "10.00" matches Case 10, and a non-numeric
-            ' value throws InvalidCastException. If neither case matches, Inicializar_Valores is
-            ' not called, so the earlier rate portions and withholdings remain.
-            Select Case decPivaPrv
+            ' decPivaPrv is a String field holding the rate as read ("10.0000"), so it is compared
+            ' as a number: a String test would turn each Case into text ("10") and match nothing. A
+            ' non-numeric value throws InvalidCastException. If neither case matches,
+            ' Inicializar_Valores is not called, so the earlier rate portions and withholdings remain.
+            Select Case CDec(decPivaPrv)
                 Case 10
                     Inicializar_Valores()
                     ' 0.9 is a Double, so under Option Strict Off this is worked in Double and
@@ -341,6 +341,9 @@ Partial Public Class frmChp_Poliza
                     decIva10 = (decVa10 * mIva1) / 100
                     decIvaRet = decVa10 * 0.1
                     decOtrRet = decVa10 * 0.1
+                    ' An import document (decVaTot not positive) keeps the portion in the Im set,
+                    ' the one Calcular_Totales sums for it.
+                    If decVaTot <= 0 Then decVaIm10 = decVa10 : decIvaIm10 = decIva10 : decVa10 = 0 : decIva10 = 0
                 Case 15
                     Inicializar_Valores()
                     ' With decTot 950, decVa15 is 1000. Both withholdings here use mIva1, not
@@ -349,6 +352,7 @@ Partial Public Class frmChp_Poliza
                     decIva15 = (decVa15 * mIva0) / 100
                     decIvaRet = (decVa15 * mIva1) / 100
                     decOtrRet = (decVa15 * mIva1) / 100
+                    If decVaTot <= 0 Then decVaIm15 = decVa15 : decIvaIm15 = decIva15 : decVa15 = 0 : decIva15 = 0
             End Select
             ' In the withholding branch only the single rate portion survives. The zero-rate and
             ' Ex portions are cleared even when no Case matched.
@@ -482,7 +486,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdZon.Dispose()
             dapZon.Dispose()
-            darZon.Close()
+            If Not darZon Is Nothing Then darZon.Close()
 
             cnnBDOpeZon.Close()
             cnnBDOpeZon.Dispose()
@@ -517,7 +521,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdIvaPrv.Dispose()
             dapIvaPrv.Dispose()
-            darIvaPrv.Close()
+            If Not darIvaPrv Is Nothing Then darIvaPrv.Close()
 
             cnnBDOpeIvaPrv.Close()
             cnnBDOpeIvaPrv.Dispose()

@@ -14,9 +14,9 @@ Partial Public Class frmChp_Poliza
         cnnBDCnt.Open()
         For intI = 0 To davCdx.Count - 1
             Try
-                ' Each pass reads the grid's current row, not row intI; the current row is moved
-                ' forward at the end of the pass, so the walk depends on that cursor.
-                strCtaContab = davCdx.Item(grdCdx.CurrentRowIndex()).Item("aCta")
+                ' Each pass reads row intI, whichever row the user left selected; the grid's
+                ' current row follows at the end of the pass.
+                strCtaContab = davCdx.Item(intI).Item("aCta")
                 ' Leer_CtaContab2 runs its query on cnnBDCnt, so the connection must already be
                 ' open here.
                 Leer_CtaContab2()
@@ -114,7 +114,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If Not darCuenta Is Nothing Then darCuenta.Close()
         End Try
     End Sub
 #End Region
@@ -220,7 +220,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdCxp.Dispose()
             dapCxp.Dispose()
-            darCxp.Close()
+            If Not darCxp Is Nothing Then darCxp.Close()
             cnnBDCxp.Close()
             cnnBDCxp.Dispose()
         End Try
@@ -271,7 +271,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If Not darAlm Is Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

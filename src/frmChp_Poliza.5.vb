@@ -81,7 +81,6 @@ Partial Public Class frmChp_Poliza
         Asigna_PolizaCH()
 
         Activar_cuenta(False)
-        chkPoliza.Checked = True
         ' Cancel (34) stays disabled until a bank is found in txtBan_TextChanged.
         tbaPrincipal.Buttons(34).Enabled = False
         strRef = ""
@@ -200,6 +199,7 @@ Partial Public Class frmChp_Poliza
                         Me.txtCc1.Focus()
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString)
                 End Try
                 ' The cursor is reset after the Try, whether the block finished, left early or
                 ' threw.

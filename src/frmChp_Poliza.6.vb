@@ -18,7 +18,12 @@ Partial Public Class frmChp_Poliza
                     txtImporte.Focus()
                 End If
             Else
-                txtImporte.Text = Format(CDec(txtImporte.Text), "#,##0.00")
+                Try
+                    txtImporte.Text = Format(CDec(txtImporte.Text), "#,##0.00")
+                Catch ex As Exception
+                    MessageBox.Show("Importe " & txtImporte.Text & " inválido. ", "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                    txtImporte.Text = "" : txtImporte.Focus() : Exit Sub
+                End Try
                 decImporte = CDec(txtImporte.Text)
                 ' The amount is rounded to 2 decimals before it is spelled out, so the words match
                 ' the displayed figure.

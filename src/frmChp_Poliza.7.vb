@@ -323,7 +323,7 @@ Partial Public Class frmChp_Poliza
 
                     Catch ex As Exception
                         strCtaContab = ""
-                        strCtaContabCh = ""
+                        strCtaContabPv = ""
 
                     End Try
 
@@ -374,7 +374,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If Not darPrv Is Nothing Then darPrv.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
 
@@ -661,7 +661,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If Not darBan Is Nothing Then darBan.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -749,7 +749,7 @@ Partial Public Class frmChp_Poliza
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         Finally
             dapImporte.Dispose()
             ' Disposing the DataSet does not clear its tables, so Exhibe_Saldo can still read the

@@ -24,18 +24,21 @@ Partial Public Class frmChp_Poliza
         End If
         For intI = 0 To modDavDoc.Count - 1
             Try
-                ' If a column cannot be read, the variable keeps the value from the previous row,
-                ' because the empty Catch leaves it unchanged.
+                ' If a column cannot be read, the variable is left empty, so no value of the
+                ' previous row is written with this one.
                 strClave = modDavDoc.Item(grdDoc.CurrentRowIndex).Item("aCve")
             Catch ex As Exception
+                strClave = ""
             End Try
             Try
                 strDoc = modDavDoc.Item(grdDoc.CurrentRowIndex).Item("aDoc")
             Catch ex As Exception
+                strDoc = ""
             End Try
             Try
                 strNum = modDavDoc.Item(grdDoc.CurrentRowIndex).Item("aNum")
             Catch ex As Exception
+                strNum = ""
             End Try
             Try
                 decDeb = modDavDoc.Item(grdDoc.CurrentRowIndex).Item("aPago")
@@ -370,6 +373,7 @@ Partial Public Class frmChp_Poliza
             Dim frmImp As New frmChp_ImpReportes
             ' Any error while printing is swallowed, and no message is shown.
             frmImp.ShowDialog()
+            frmImp.Dispose()
         Catch ex As Exception
 
         End Try
@@ -436,6 +440,8 @@ Partial Public Class frmChp_Poliza
             End If
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' No lines are registered from a view this query did not fill.
+            Exit Sub
         Finally
             dapPolPro.Dispose()
             dasPolPro.Dispose()
@@ -489,6 +495,8 @@ Partial Public Class frmChp_Poliza
             End If
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' No lines are registered from a view this query did not fill.
+            Exit Sub
         Finally
             dapPolCdx.Dispose()
             dasPolCdx.Dispose()

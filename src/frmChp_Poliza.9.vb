@@ -175,7 +175,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdConPol.Dispose()
             dapConPol.Dispose()
-            darConPol.Close()
+            If Not darConPol Is Nothing Then darConPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -200,7 +200,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
-            darNivInf.Close()
+            If Not darNivInf Is Nothing Then darNivInf.Close()
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()
         End Try
@@ -227,7 +227,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If Not darCuenta Is Nothing Then darCuenta.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -264,7 +264,7 @@ Partial Public Class frmChp_Poliza
         Finally
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
-            darTipPol.Close()
+            If Not darTipPol Is Nothing Then darTipPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

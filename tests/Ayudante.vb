@@ -20,6 +20,11 @@ Public Module Ayudante
         Carga_Parametros()
     End Sub
 
+    ' La misma cadena de conexión hacia un puerto cerrado, con un plazo corto.
+    Public Function Sin_Servidor(ByVal strCnn As String) As String
+        Return strCnn.Replace(modSvrSql, "127.0.0.1,1") & ";Connect Timeout=1"
+    End Function
+
     Public Function Consulta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray objValores() As Object) As DataTable
         Dim datTabla As New DataTable
         Using cnn As New SqlConnection(strCnn)

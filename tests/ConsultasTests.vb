@@ -82,4 +82,45 @@ Public Class ConsultasTests
         Assert.Equal("NO NEGOCIABLE", Consulta(modstrcnnBDCnt, "SELECT ChpChe_Leyenda FROM ChpChe WHERE ChpChe_Ban = '18'").Rows(0)(0))
     End Sub
 
+    ' La auditoría a contabilidad revisa todos los cheques, también el que el filtro de fechas oculta (con hora en el
+    ' último día).
+    <Fact>
+    Public Sub La_auditoria_a_contabilidad_revisa_todos_los_cheques()
+        Inicia()
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO ChpChe VALUES ('CH77000001', '000001', @p0, '77', 'BANCO', '0', 'CON HORA', 100, '0', 'PAGO', '', '0')", Today.AddHours(23))
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO ChpChe VALUES ('CH77000002', '000002', @p0, '77', 'BANCO', '0', 'SIN HORA', 100, '0', 'PAGO', '', '0')", Today)
+        Using frm As New frmChp_ConsultarAudCnt
+            Assert.Empty(Con_Dialogos(Sub() frm.Show()))
+            Assert.Empty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 8)))
+            frm.chkPrv.Checked = False
+            frm.cmbAudCxp.SelectedIndex = 2
+            Assert.Contains("CH77000002", Columna(frm.grdBan, "aCve"))
+        End Using
+    End Sub
+
+    ' Datos generales: un tipo de cambio mal escrito queda en 1; un IVA que no es número se avisa y la forma sigue
+    ' abierta; sin servidor, la carga avisa y la forma abre.
+    <Fact>
+    Public Sub Los_datos_generales_avisan_lo_que_no_pueden_leer_ni_grabar()
+        Inicia()
+        Using frm As New frmChp_DatGrl
+            Assert.Empty(Con_Dialogos(Sub() frm.Show()))
+            Captura(frm.txtTipCam, "1.2.3")
+            Assert.Equal("1.0000", frm.txtTipCam.Text)
+            frm.txtIva0.Text = "ABC"
+            Assert.Single(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 2)))
+            Assert.True(frm.Visible)
+        End Using
+        Dim strCnn As String = modstrcnnBDCnt
+        modstrcnnBDCnt = Sin_Servidor(strCnn)
+        Try
+            Using frm As New frmChp_DatGrl
+                Assert.NotEmpty(Con_Dialogos(Sub() frm.Show()))
+                Assert.True(frm.Visible)
+            End Using
+        Finally
+            modstrcnnBDCnt = strCnn
+        End Try
+    End Sub
+
 End Class

@@ -1,5 +1,5 @@
 ' La interfase a Cuentas por Pagar: pagar con el cheque los documentos del proveedor, y sus parámetros.
-' Claves propias: bancos '81'-'86', proveedores '81001'-'81006' y '83001', cuentas bajo '8100'.
+' Claves propias: bancos '81'-'88', proveedores '81001'-'81008' y '83001', cuentas bajo '8100'.
 Public Class CuentasPorPagarTests
     Implements IDisposable
 
@@ -269,6 +269,41 @@ Public Class CuentasPorPagarTests
             Ejecuta(modstrcnnBDCxp, "UPDATE CxpPrm SET CxpPrm_CtaIva = @p0, CxpPrm_NomIva = @p1 WHERE CxpPrm_Cve = '0001'",
                     datPrm.Rows(0)(0), datPrm.Rows(0)(1))
         End Try
+    End Sub
+
+    ' Una factura de importación (sólo importes Im) con retención, de un proveedor con tasa de 10: su renglón de la DIOT
+    ' lleva el pago en los importes de importación y en su total.
+    <Fact>
+    Public Sub La_diot_de_una_importacion_con_retencion_lleva_el_pago_en_sus_importes_de_importacion()
+        Datos("87", "81007", "8701", 1740D)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIva VALUES ('R87', 10)")
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeZon (OpeZon_Cve, OpeZon_Nom, OpeZon_Iva) VALUES ('87', 'ZONA 87', 'R87')")
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePrv SET OpePrv_Zon = '87' WHERE OpePrv_Cve = '81007'")
+        Ejecuta(modstrcnnBDDot, "UPDATE DotDoc SET DotDoc_Va15 = 0, DotDoc_Iva15 = 0, DotDoc_VaTot = 0, DotDoc_IvaTot = 0, DotDoc_VaIm10 = 1500, " & _
+            "DotDoc_IvaIm10 = 240, DotDoc_VaImTot = 1500, DotDoc_IvaImTot = 240, DotDoc_IvaRet = 150 WHERE DotDoc_Prv = '81007'")
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Cheque(frm, "87", "81007", Paga("1740"))
+            Assert.Empty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+        End Using
+        Dim drwDot As DataRow = Consulta(modstrcnnBDDot, "SELECT DotDoc_Va10, DotDoc_VaIm10, DotDoc_VaImTot FROM DotDoc WHERE DotDoc_Tip = '1' AND DotDoc_Prv = '81007'").Rows(0)
+        Assert.Equal({"0.00", "1933.33", "1933.33"}, drwDot.ItemArray.Select(Function(o) CDec(o).ToString("0.00")))
+    End Sub
+
+    ' Sin conexión a la DIOT al grabar, la lectura de la factura avisa y el cheque se graba.
+    <Fact>
+    Public Sub Sin_conexion_a_la_diot_el_cheque_se_graba_con_el_aviso()
+        Datos("88", "81008", "8801", 1740D)
+        Dim strCnn As String = modstrcnnBDDot
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Cheque(frm, "88", "81008", Paga("1740"))
+            modstrcnnBDDot = Sin_Servidor(strCnn)
+            Try
+                Assert.NotEmpty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+            Finally
+                modstrcnnBDDot = strCnn
+            End Try
+        End Using
+        Assert.Equal(1, Consulta(modstrcnnBDCnt, "SELECT * FROM ChpChe WHERE ChpChe_Ban = '88'").Rows.Count)
     End Sub
 
 End Class

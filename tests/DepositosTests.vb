@@ -121,4 +121,39 @@ Public Class DepositosTests
         frm.btnBorrar.PerformClick()
     End Sub
 
+    ' Un importe mal escrito se avisa y se vuelve a pedir; sin conexión a los proveedores, la búsqueda del
+    ' depositante (que corre ya al crear la forma) avisa y la forma abre.
+    <Fact>
+    Public Sub Un_importe_mal_escrito_y_una_busqueda_sin_conexion_se_avisan()
+        Dim frm = Abre_Deposito()
+        Assert.Equal({"Importe 1.2.3 inválido. "}, Con_Dialogos(Sub() Captura(frm.txtImporte, "1.2.3")))
+        frm.Close()
+        Dim strCnn As String = modstrcnnBDOpe
+        modstrcnnBDOpe = Sin_Servidor(strCnn)
+        Try
+            Assert.NotEmpty(Con_Dialogos(Sub()
+                                             frm = New frmChp_AltDep
+                                             frm.Show()
+                                         End Sub))
+        Finally
+            modstrcnnBDOpe = strCnn
+        End Try
+        Assert.True(frm.Visible)
+        frm.Close()
+    End Sub
+
+    ' Si otra póliza ya tomó el folio que se muestra, el depósito se graba con el que da el procedimiento.
+    <Fact>
+    Public Sub El_deposito_se_graba_con_el_folio_que_da_el_procedimiento()
+        Dim frm = Abre_Deposito()
+        Dim strFolio As String = frm.lblFolio.Text
+        Ejecuta(modstrcnnBDCnt, "UPDATE CntTipPol SET CntTipPol_Fol" & modMesOpe & " = CntTipPol_Fol" & modMesOpe & " + 1 WHERE CntTipPol_Clave = 'CH'")
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO CntPol (CntPol_Clave, CntPol_Tip, CntPol_Mes, CntPol_Fol, CntPol_Fec) VALUES (@p0, 'CH', @p1, @p2, @p3)",
+                "CH" & modMesOpe & strFolio, modMesOpe, strFolio, Today)
+        Abono(frm, "0002", "COBRO A CLIENTES", "1000")
+        Assert.Empty(Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+        Assert.Equal(2, Consulta(modstrcnnBDCnt, "SELECT * FROM CntCdx WHERE CntCdx_Clave = @p0", "CH" & modMesOpe & Format(CInt(strFolio) + 1, "000000")).Rows.Count)
+        frm.Close()
+    End Sub
+
 End Class

@@ -127,4 +127,83 @@ Public Class PolizaTests
             "WHERE CntCdx_Clave LIKE 'CH%' AND CntCdx_Cta = '1102 0001 0016'"))
     End Sub
 
+    ' Con el renglón del banco seleccionado, la validación revisa también el primero: su cuenta, quitada del catálogo
+    ' después de capturarla, se rehúsa y nada se graba.
+    <Fact>
+    Public Sub La_validacion_revisa_cada_renglon_aunque_otro_este_seleccionado()
+        Banco("19")
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Assert.Empty(Con_Dialogos(Sub() Captura_Cheque(frm, "19")))
+            Ejecuta(modstrcnnBDCnt, "UPDATE CntCat SET CntCat_Clave = '6000 0001 9001' WHERE CntCat_Clave = '6000 0001 0001'")
+            Try
+                frm.grdCdx.CurrentRowIndex = 2
+                Assert.Equal({"No existe la cuenta contable 6000 0001 0001"}, Con_Dialogos(Sub() Boton(frm.tbaPrincipal, 32)))
+            Finally
+                Ejecuta(modstrcnnBDCnt, "UPDATE CntCat SET CntCat_Clave = '6000 0001 0001' WHERE CntCat_Clave = '6000 0001 9001'")
+            End Try
+        End Using
+        Assert.Empty(Renglones("SELECT * FROM ChpChe WHERE ChpChe_Ban = '19'"))
+    End Sub
+
+    ' "Exhibe póliza" muestra el parámetro; un importe mal escrito se avisa y se vuelve a pedir.
+    <Fact>
+    Public Sub Exhibe_poliza_sigue_el_parametro_y_un_importe_mal_escrito_se_vuelve_a_pedir()
+        Banco("20")
+        Dim strExhPol As String = modExhPol
+        modExhPol = "0"
+        Try
+            Using frm As frmChp_Poliza = Abre_Poliza()
+                Assert.False(frm.chkPoliza.Checked)
+                Dim lstMsg As List(Of String) = Con_Dialogos(Sub()
+                                                                 Captura(frm.txtBan, "20")
+                                                                 Captura(frm.txtDescripcionCheque, "JUAN PEREZ")
+                                                                 Captura(frm.txtDescPoliza, "PAGO")
+                                                                 Captura(frm.txtImporte, "1.2.3")
+                                                             End Sub)
+                Assert.Equal({"Importe 1.2.3 inválido. "}, lstMsg)
+                Assert.Equal("", frm.txtImporte.Text)
+            End Using
+        Finally
+            modExhPol = strExhPol
+        End Try
+    End Sub
+
+    ' Si la póliza no se puede grabar (otra ya tiene su clave), se avisa y no quedan sus movimientos ni su alta en la bitácora.
+    <Fact>
+    Public Sub Una_poliza_que_no_se_graba_no_deja_movimientos_ni_bitacora()
+        Banco("21")
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Dim strFolio As String = frm.lblFolio.Text
+            Dim strClave As String = "CH" & modMesOpe & strFolio
+            Ejecuta(modstrcnnBDCnt, "INSERT INTO CntPol (CntPol_Clave, CntPol_Tip, CntPol_Mes, CntPol_Fol, CntPol_Fec) VALUES (@p0, 'CH', @p1, @p2, @p3)",
+                    strClave, modMesOpe, strFolio, Today)
+            Assert.StartsWith("Error al actualizar datos: ", Assert.Single(Graba_Cheque(frm, "21")))
+            Assert.Empty(Renglones("SELECT * FROM CntCdx WHERE CntCdx_Clave = @p0", strClave))
+            Assert.Empty(Renglones("SELECT * FROM CntSeg WHERE CntSeg_Actividad LIKE @p0", "Alta: Póliza  CH" & strFolio & "%"))
+        End Using
+    End Sub
+
+    Private Function Lineas(ByVal frm As frmChp_Poliza) As String()
+        Return frm.davCdx.Cast(Of DataRowView).Select(Function(r) String.Join(" ", r("aCta").ToString.Trim, CDec(r("aDeb")).ToString("0"), CDec(r("aHab")).ToString("0"))).ToArray
+    End Function
+
+    ' Un proveedor sin cuenta contable no quita la del banco: el abono automático va al banco.
+    <Fact>
+    Public Sub Un_proveedor_sin_cuenta_deja_el_abono_en_el_banco()
+        Banco("22")
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom) VALUES ('22001', 'PEJJ800101AB1', 'PROVEEDOR SIN CUENTA')")
+        Using frm As frmChp_Poliza = Abre_Poliza()
+            Con_Dialogos(Sub()
+                             Captura(frm.txtBan, "22")
+                             frm.txtProveedor.Text = "22001"
+                             Captura(frm.txtDescPoliza, "PAGO")
+                             Captura(frm.txtImporte, "1500")
+                             Cuenta(frm, "6000 0001 0001")
+                             Captura(frm.txtConc, "PAPELERIA")
+                             Captura(frm.txtDebe, "1500")
+                         End Sub)
+            Assert.Equal({"6000 0001 0001 1500 0", "1102 0001 0022 0 1500"}, Lineas(frm))
+        End Using
+    End Sub
+
 End Class

@@ -122,6 +122,16 @@ Public Class ReportesTests
                      "Leyenda: NO NEGOCIABLE" & vbCrLf & "PagueseA: PAGUESE REIMPRESION" & vbCrLf & "ConceptoPoliza: CONCEPTO 760002" & vbCrLf &
                      "Folio: 760002", strTexto)
         Assert.Equal({strClave, strClave}, Claves())
+
+        ' La póliza 760001 no tiene cheque: se imprime sin los datos del cheque impreso antes.
+        Using frm As New frmChp_ConsultaPol
+            frm.Show()
+            Dim dav As DataView = frm.grdPol.DataSource
+            frm.grdPol.CurrentRowIndex = dav.Cast(Of DataRowView).ToList.FindIndex(Function(r) r("aCve") = "CH" & modMesOpe & "760001")
+            Assert.Equal({TITULO}, Imprime(Sub() Boton(frm.tbaPrincipal, 6)))
+        End Using
+        Assert.Equal("cyrPoliza.rpt" & vbCrLf & "Importe: 0" & vbCrLf & "ImporteTexto: " & vbCrLf & "Leyenda: " & vbCrLf & "PagueseA: " & vbCrLf &
+                     "ConceptoPoliza: " & vbCrLf & "Folio: ", strTexto)
     End Sub
 
     <Fact>
