@@ -67,7 +67,7 @@ Public Class frmChp_ConsultaPol
     Private strFiltro As String
     Private strFilNombre As String
     '
-    Private Sub frmCnt_ConsultaPol_Load(ByVal sender As System.Object, _
+    Private Sub frmChp_ConsultaPol_Load(ByVal sender As System.Object, _
                 ByVal e As System.EventArgs) Handles MyBase.Load
         'Para exhibir el logo
         claExhibeLogo.clase_ExhibeLogo()

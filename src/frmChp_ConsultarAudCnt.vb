@@ -38,7 +38,7 @@ Public Class frmChp_ConsultarAudCnt
 
 #Region "Inicialización"
 
-    Private Sub frmCnt_ConsultarBancos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChp_ConsultarAudCnt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Obtiene logo
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
@@ -615,7 +615,7 @@ Public Class frmChp_ConsultarAudCnt
                                 ' One update already covers every line of this voucher, so the
                                 ' scan stops at the first line with a reference and moves on to
                                 ' the next voucher.
-                                GoTo SalirWhile
+                                GoTo SiguientePoliza
 
                             End If
 
@@ -624,7 +624,7 @@ Public Class frmChp_ConsultarAudCnt
                     Catch ex As Exception
 
                     End Try
-SalirWhile:
+SiguientePoliza:
                     intI = intI + 1
                 End While
 

@@ -41,7 +41,7 @@ Partial Public Class frmChp_ConsultarAudCxp
     Dim bLoad As Boolean = True
 #End Region
 #Region "Load"
-    Private Sub frmCnt_ConsultarBancos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChp_ConsultarAudCxp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         modClaveBan = ""

@@ -48,7 +48,7 @@ Public Class frmChp_ConsultarCheques
 
 #Region " Windows Form Designer generated code "
 
-    Private Sub frmCnt_ConsultarBancos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChp_ConsultarCheques_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '****************Se visualiza con el logo del cliente****************************************
         'Obtiene el logo del cliente.
         claExhibeLogo.clase_ExhibeLogo()
@@ -140,7 +140,7 @@ Public Class frmChp_ConsultarCheques
         Procesa_grid()
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChe.SelectedIndexChanged
+    Private Sub cmbChe_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChe.SelectedIndexChanged
         If bLoad Then Exit Sub
         Procesa_grid()
     End Sub

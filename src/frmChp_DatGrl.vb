@@ -53,7 +53,7 @@ Partial Public Class frmChp_DatGrl
 
     End Sub
 
-    Private Sub frmCnt_DatGrl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChp_DatGrl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         Call Msg_Error()

@@ -8,7 +8,7 @@ Partial Public Class frmChp_Poliza
 
 #End Region
 
-    Private Sub frmCnt_Poliza_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChp_Poliza_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Propósito: Identificar arquitectura para instanciar rutas en ambientes de 32 y 64 bits
 
@@ -123,7 +123,7 @@ Partial Public Class frmChp_Poliza
 
     End Sub
 
-    Private Sub frmCnt_Poliza_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmChp_Poliza_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
         Inicializar_camposTxt()
         ' The timer is stopped so it does not tick after the form is gone.
         Timer2.Enabled = False

@@ -257,10 +257,10 @@ Partial Public Class frmChp_Poliza
                     bolExisteDoc = True
                 End If
             End If
-        Catch var As Exception
+        Catch ex As Exception
             ' Errors are only shown to the user, so callers must check bolExisteDoc rather than
             ' rely on an exception.
-            MessageBox.Show(var.Message.ToString)
+            MessageBox.Show(ex.Message.ToString)
         Finally
             cmdDocFac.Dispose()
             dapDocFac.Dispose()
@@ -276,7 +276,7 @@ Partial Public Class frmChp_Poliza
     ''' <summary>
     ''' This splits decTot across the tax-rate portions. When there is no withholding, the split
     ''' follows the document's current proportions. Otherwise all of decTot goes to the single
-    ''' portion chosen by decPivaPrv, and withholdings are applied to it.
+    ''' portion chosen by strPivaPrv, and withholdings are applied to it.
     ''' </summary>
     Private Sub Asignar_Valores()
         If decIvaRet = 0 Then
@@ -327,11 +327,11 @@ Partial Public Class frmChp_Poliza
             End If
             Calcular_Totales()
         Else
-            ' decPivaPrv is a String field holding the rate as read ("10.0000"), so it is compared
+            ' strPivaPrv is a String field holding the rate as read ("10.0000"), so it is compared
             ' as a number: a String test would turn each Case into text ("10") and match nothing. A
             ' non-numeric value throws InvalidCastException. If neither case matches,
             ' Inicializar_Valores is not called, so the earlier rate portions and withholdings remain.
-            Select Case CDec(decPivaPrv)
+            Select Case CDec(strPivaPrv)
                 Case 10
                     Inicializar_Valores()
                     ' 0.9 is a Double, so under Option Strict Off this is worked in Double and
@@ -451,7 +451,7 @@ Partial Public Class frmChp_Poliza
 
 #Region " Leer Zon "
     ''' <summary>
-    ''' This reads the zone keyed by strZonPrv, then loads that zone's rate into decPivaPrv.
+    ''' This reads the zone keyed by strZonPrv, then loads that zone's rate into strPivaPrv.
     ''' </summary>
     Private Sub Leer_Zon()
         bolExisteZon = False
@@ -476,13 +476,13 @@ Partial Public Class frmChp_Poliza
                     ' cnnBDOpeZon.
                     Leer_IvaPrv()
                     ' This is set even when Leer_IvaPrv found no rate, because that method handles
-                    ' its own errors. A found zone therefore does not mean decPivaPrv holds a
+                    ' its own errors. A found zone therefore does not mean strPivaPrv holds a
                     ' rate.
                     bolExisteZon = True
                 End If
             End If
-        Catch var As Exception
-            MessageBox.Show(var.Message.ToString)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         Finally
             cmdZon.Dispose()
             dapZon.Dispose()
@@ -499,7 +499,7 @@ Partial Public Class frmChp_Poliza
         Try
             ' Assigning 0 to this String field stores "0", which matches no Case in
             ' Asignar_Valores. The value stays "0" when the rate row or column is missing.
-            decPivaPrv = 0
+            strPivaPrv = 0
             cnnBDOpeIvaPrv.ConnectionString = modstrcnnBDOpe
             cnnBDOpeIvaPrv.Open()
             strIvaPrv = "SELECT * FROM OpeIva WHERE " & _
@@ -510,14 +510,14 @@ Partial Public Class frmChp_Poliza
             If darIvaPrv.HasRows Then
                 If darIvaPrv.Read Then
                     Try
-                        decPivaPrv = darIvaPrv.GetDecimal(1)
+                        strPivaPrv = darIvaPrv.GetDecimal(1)
                     Catch ex As Exception
-                        decPivaPrv = 0
+                        strPivaPrv = 0
                     End Try
                 End If
             End If
-        Catch var As Exception
-            MessageBox.Show(var.Message.ToString)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         Finally
             cmdIvaPrv.Dispose()
             dapIvaPrv.Dispose()

@@ -357,8 +357,8 @@ Partial Public Class frmChp_Poliza
                     End Try
 
                     ' A supplier with no VAT rate of its own uses the default rate modPiva.
-                    If decPivaPrv = 0 Then
-                        decPivaPrv = modPiva
+                    If strPivaPrv = 0 Then
+                        strPivaPrv = modPiva
                     End If
 
                     bolExistePrv = True

@@ -350,10 +350,10 @@ Partial Public Class frmChp_Poliza
     Private strTip As String
     Private strNomPrv As String
     ''' <summary>
-    ''' The "dec" prefix notwithstanding, this is a String, so any arithmetic on it needs an
-    ''' explicit conversion. It starts as Nothing, not as zero.
+    ''' A String, so any arithmetic on it needs an explicit conversion. It starts as Nothing,
+    ''' not as zero.
     ''' </summary>
-    Private decPivaPrv As String
+    Private strPivaPrv As String
     Private strTabIvaPrv As String
     Private strNalExt As String
     Private intVec As Integer

@@ -211,7 +211,7 @@ Partial Public Class Catalog
                     Query(TxUpdate(Tx(s, vars)), vars, Nothing, n) : Done(1, &HC5, n)
                 Case "DELETE"
                     Dim t = Tx(s, vars)
-                    If Not t(1).Iz("FROM") Then t.Insert(1, New Tok("w"c, "FROM"))
+                    If Not t(1).IsWord("FROM") Then t.Insert(1, New Tok("w"c, "FROM"))
                     Query(Render(t), vars, Nothing, n) : Done(1, &HC4, n)
                 Case "EXEC", "EXECUTE"
                     Dim i = 2, args As New List(Of KeyValuePair(Of String, Object))
@@ -228,7 +228,7 @@ Partial Public Class Catalog
                     Next
                 Case "SET"
                     If s(1).T.StartsWith("@") Then vars(s(1).T) = Value(s.Skip(3).ToList(), vars)
-                    If s(1).Iz("NOCOUNT") Then NoCount = s(2).Iz("ON")
+                    If s(1).IsWord("NOCOUNT") Then NoCount = s(2).IsWord("ON")
                 Case "CREATE", "DROP", "ALTER"
                     Ddl(s)
                 Case "RETURN"
@@ -250,7 +250,7 @@ Partial Public Class Catalog
         If t.Count = 1 Then
             Dim x = t(0)
             If x.K = "s"c Then Return x.T
-            If x.Iz("NULL") Then Return Nothing
+            If x.IsWord("NULL") Then Return Nothing
             If x.K = "w"c AndAlso x.T.StartsWith("@") Then
                 Dim v As Object = Nothing : vars.TryGetValue(x.T, v) : Return v
             End If
@@ -273,23 +273,23 @@ Partial Public Class Catalog
 
     Sub Ddl(s As List(Of Tok))
         Dim what = s(1).T.ToUpperInvariant()
-        If s(1).Iz("UNIQUE") Then what = s(2).T.ToUpperInvariant()
+        If s(1).IsWord("UNIQUE") Then what = s(2).T.ToUpperInvariant()
         Select Case what
             Case "TABLE"
-                If s(0).Iz("CREATE") Then Exec(TxTable(s)) Else Exec(Render(s))
+                If s(0).IsWord("CREATE") Then Exec(TxTable(s)) Else Exec(Render(s))
             Case "VIEW"
-                Dim i = s.FindIndex(Function(x) x.Iz("AS"))
-                If s(0).Iz("ALTER") Then Exec("DROP VIEW " & s(2).ToString())
-                If s(0).Iz("DROP") Then Exec(Render(s)) Else Exec("CREATE VIEW " & s(2).ToString() & " AS " & Render(Tx(s.Skip(i + 1).ToList(), Nothing)))
+                Dim i = s.FindIndex(Function(x) x.IsWord("AS"))
+                If s(0).IsWord("ALTER") Then Exec("DROP VIEW " & s(2).ToString())
+                If s(0).IsWord("DROP") Then Exec(Render(s)) Else Exec("CREATE VIEW " & s(2).ToString() & " AS " & Render(Tx(s.Skip(i + 1).ToList(), Nothing)))
             Case "PROC", "PROCEDURE"
                 Exec("CREATE TABLE IF NOT EXISTS _procs (name TEXT PRIMARY KEY COLLATE NOCASE, src TEXT)")
                 Using c = Conn.CreateCommand()
-                    c.CommandText = If(s(0).Iz("DROP"), "DELETE FROM _procs WHERE name = @n", "INSERT OR REPLACE INTO _procs VALUES (@n, @s)")
+                    c.CommandText = If(s(0).IsWord("DROP"), "DELETE FROM _procs WHERE name = @n", "INSERT OR REPLACE INTO _procs VALUES (@n, @s)")
                     c.Parameters.AddWithValue("@n", s(2).T) : c.Parameters.AddWithValue("@s", Render(s))
                     c.ExecuteNonQuery()
                 End Using
             Case "INDEX", "NONCLUSTERED", "CLUSTERED"
-                s.RemoveAll(Function(x) x.Iz("CLUSTERED", "NONCLUSTERED"))
+                s.RemoveAll(Function(x) x.IsWord("CLUSTERED", "NONCLUSTERED"))
                 Exec(Render(s))
             Case Else
                 Throw New SqlErr(102, "Incorrect syntax near '" & s(1).T & "'.", 15)
@@ -302,9 +302,9 @@ Partial Public Class Catalog
         Dim src = Query("SELECT src FROM _procs WHERE name = @n", New Dictionary(Of String, Object) From {{"@n", name}}, Nothing)
         If src.Count = 0 Then Throw New SqlErr(2812, "Could not find stored procedure '" & name & "'.")
         Dim t = Lex(CStr(src(0)(0))), i = 3, vars As New Dictionary(Of String, Object)(CI), k = 0
-        If t(i).Op("(") Then t.RemoveAt(i) : t.RemoveAt(t.FindIndex(Function(x) x.Iz("AS")) - 1)
+        If t(i).Op("(") Then t.RemoveAt(i) : t.RemoveAt(t.FindIndex(Function(x) x.IsWord("AS")) - 1)
         For Each p In Items(t, i, "AS")
-            p.RemoveAll(Function(x) x.Iz("OUTPUT", "OUT", "READONLY") OrElse x.Op(")"))
+            p.RemoveAll(Function(x) x.IsWord("OUTPUT", "OUT", "READONLY") OrElse x.Op(")"))
             If p.Count = 0 Then Continue For
             Dim eq = p.FindIndex(Function(x) x.Op("=")), decl = Render(p.Skip(1).Take(If(eq < 0, p.Count, eq) - 1))
             Dim v As Object = If(eq < 0, Nothing, Value(p.Skip(eq + 1).ToList(), vars))

@@ -8,7 +8,7 @@ Public Class Tok
     Sub New(k As Char, t As String)
         Me.K = k : Me.T = t
     End Sub
-    Function Iz(ParamArray words As String()) As Boolean
+    Function IsWord(ParamArray words As String()) As Boolean
         Return K = "w"c AndAlso words.Any(Function(w) String.Equals(T, w, StringComparison.OrdinalIgnoreCase))
     End Function
     Function Op(x As String) As Boolean
@@ -83,7 +83,7 @@ Public Module Sql
     Public Function Statements(t As List(Of Tok)) As List(Of List(Of Tok))
         Dim r As New List(Of List(Of Tok)), cur As New List(Of Tok), depth = 0, cases = 0
         For Each x In t
-            If cur.Count > 1 AndAlso cur(0).Iz("CREATE", "ALTER") AndAlso cur(1).Iz("VIEW", "PROC", "PROCEDURE") Then cur.Add(x) : Continue For
+            If cur.Count > 1 AndAlso cur(0).IsWord("CREATE", "ALTER") AndAlso cur(1).IsWord("VIEW", "PROC", "PROCEDURE") Then cur.Add(x) : Continue For
             If x.Op(";") AndAlso depth = 0 Then
                 If cur.Count > 0 Then r.Add(cur) : cur = New List(Of Tok)
                 Continue For
@@ -91,8 +91,8 @@ Public Module Sql
             If depth = 0 AndAlso cur.Count > 0 AndAlso Starts(cur, x, cases) Then r.Add(cur) : cur = New List(Of Tok)
             If x.Op("(") Then depth += 1
             If x.Op(")") Then depth -= 1
-            If x.Iz("CASE") Then cases += 1
-            If x.Iz("END") AndAlso cases > 0 Then cases -= 1
+            If x.IsWord("CASE") Then cases += 1
+            If x.IsWord("END") AndAlso cases > 0 Then cases -= 1
             cur.Add(x)
         Next
         If cur.Count > 0 Then r.Add(cur)
@@ -100,15 +100,15 @@ Public Module Sql
     End Function
 
     Function Starts(cur As List(Of Tok), x As Tok, cases As Integer) As Boolean
-        If Not x.Iz("SELECT", "INSERT", "UPDATE", "DELETE", "EXEC", "EXECUTE", "DECLARE", "SET", "CREATE", "DROP", "ALTER",
+        If Not x.IsWord("SELECT", "INSERT", "UPDATE", "DELETE", "EXEC", "EXECUTE", "DECLARE", "SET", "CREATE", "DROP", "ALTER",
                     "IF", "RETURN", "PRINT", "USE", "BEGIN", "END", "COMMIT", "ROLLBACK", "GO") Then Return False
         Dim f = cur(0)
-        If x.Iz("END") Then Return cases = 0
-        If x.Iz("SELECT") Then
-            If cur(cur.Count - 1).Iz("UNION", "ALL", "EXCEPT", "INTERSECT") Then Return False
-            If f.Iz("INSERT") AndAlso Not cur.Exists(Function(y) y.Iz("VALUES")) Then Return False
+        If x.IsWord("END") Then Return cases = 0
+        If x.IsWord("SELECT") Then
+            If cur(cur.Count - 1).IsWord("UNION", "ALL", "EXCEPT", "INTERSECT") Then Return False
+            If f.IsWord("INSERT") AndAlso Not cur.Exists(Function(y) y.IsWord("VALUES")) Then Return False
         End If
-        If x.Iz("SET") AndAlso f.Iz("UPDATE") AndAlso Not cur.Exists(Function(y) y.Iz("SET")) Then Return False
+        If x.IsWord("SET") AndAlso f.IsWord("UPDATE") AndAlso Not cur.Exists(Function(y) y.IsWord("SET")) Then Return False
         Return True
     End Function
 
@@ -135,7 +135,7 @@ Public Module Sql
         Dim r As New List(Of List(Of Tok)), cur As New List(Of Tok), depth = 0
         While i < t.Count
             Dim x = t(i)
-            If depth = 0 AndAlso x.Iz(stops) Then Exit While
+            If depth = 0 AndAlso x.IsWord(stops) Then Exit While
             If x.Op("(") Then depth += 1
             If x.Op(")") Then depth -= 1
             If x.Op(",") AndAlso depth = 0 Then r.Add(cur) : cur = New List(Of Tok) Else cur.Add(x)
@@ -222,7 +222,7 @@ Partial Public Class Catalog
     ' INSERT [INTO] t [(cols)] VALUES (...)[, (...)]: the columns named (a positional insert skips IDENTITY columns,
     ' which get MAX+1), values into datetime and decimal columns converted. One SQLite statement per row.
     Function TxInsert(t As List(Of Tok)) As List(Of String)
-        Dim i = If(t(1).Iz("INTO"), 2, 1), tbl = t(i).ToString(), info = TableCols(t(i).T)
+        Dim i = If(t(1).IsWord("INTO"), 2, 1), tbl = t(i).ToString(), info = TableCols(t(i).T)
         i += 1
         Dim cols As List(Of String)
         If i < t.Count AndAlso t(i).Op("(") Then
@@ -232,7 +232,7 @@ Partial Public Class Catalog
         End If
         Dim idn = info.Where(Function(c) c.Value.Contains("identity") AndAlso Not cols.Contains(c.Key, CI)).Select(Function(c) c.Key).ToList()
         Dim head = "INSERT INTO " & tbl & " (" & String.Join(", ", cols.Concat(idn)) & ") "
-        If i >= t.Count OrElse Not t(i).Iz("VALUES") Then Return New List(Of String) From {"INSERT INTO " & tbl & " (" & String.Join(", ", cols) & ") " & Render(t.Skip(i))}
+        If i >= t.Count OrElse Not t(i).IsWord("VALUES") Then Return New List(Of String) From {"INSERT INTO " & tbl & " (" & String.Join(", ", cols) & ") " & Render(t.Skip(i))}
         i += 1
         Dim r As New List(Of String)
         While i < t.Count
@@ -267,20 +267,20 @@ Partial Public Class Catalog
         Dim i = 3, defs As New List(Of String)
         For Each it In Group(t, i)
             If it.Count = 0 Then Continue For
-            it.RemoveAll(Function(x) x.Iz("CLUSTERED", "NONCLUSTERED", "ROWGUIDCOL", "ASC"))
-            If it(0).Iz("CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK") Then defs.Add(Render(it)) : Continue For
+            it.RemoveAll(Function(x) x.IsWord("CLUSTERED", "NONCLUSTERED", "ROWGUIDCOL", "ASC"))
+            If it(0).IsWord("CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK") Then defs.Add(Render(it)) : Continue For
             Dim decl = it(1).T.ToLowerInvariant(), j = 2, rest As New List(Of Tok)
             If decl = "text" OrElse decl = "ntext" Then decl = "varchar"
             If decl = "real" Then decl = "float"
             If j < it.Count AndAlso it(j).Op("(") Then
                 Dim args = Group(it, j)
-                If Not args(0)(0).Iz("MAX") Then decl &= "_" & String.Join("_", args.Select(Function(a) Render(a)))
+                If Not args(0)(0).IsWord("MAX") Then decl &= "_" & String.Join("_", args.Select(Function(a) Render(a)))
             End If
             While j < it.Count
-                If it(j).Iz("IDENTITY") Then
+                If it(j).IsWord("IDENTITY") Then
                     decl &= "_identity" : j += 1
                     If j < it.Count AndAlso it(j).Op("(") Then Group(it, j)
-                ElseIf it(j).Iz("COLLATE") Then
+                ElseIf it(j).IsWord("COLLATE") Then
                     j += 2
                 Else
                     rest.Add(it(j)) : j += 1
@@ -298,14 +298,14 @@ Partial Public Class Catalog
     ' column they are computed from or the function that computes them.
     Sub AddHints(t As List(Of Tok), h As Dictionary(Of String, String))
         For i = 0 To t.Count - 1
-            If Not t(i).Iz("SELECT") Then Continue For
+            If Not t(i).IsWord("SELECT") Then Continue For
             Dim j = i + 1
             For Each it In Items(t, j, "FROM")
                 Dim n = it.Count, name As String = Nothing
                 If n = 0 Then Continue For
                 If n >= 2 AndAlso it(n - 1).IsName() AndAlso (it(n - 2).K <> "o"c OrElse it(n - 2).Op(")")) Then
                     name = it(n - 1).T
-                    it = it.Take(If(it(n - 2).Iz("AS"), n - 2, n - 1)).ToList()
+                    it = it.Take(If(it(n - 2).IsWord("AS"), n - 2, n - 1)).ToList()
                 Else
                     name = Render(it)
                 End If
