@@ -34,8 +34,8 @@ Partial Public Class frmChp_AltDep
         modMesOpe = Format(Val(modMesOpe), "00")
         modMesOpe = StrDup(2 - Len(modMesOpe.Trim), "0") & modMesOpe.Trim
         If modMesOpe <> CType(Format(Me.dtpFecha.Value.Month, "00"), String) Then
-            MessageBox.Show("Mes fuera del período de captura" & Chr(13) & _
-            "El mes actual de captura es " & modMesOpe & Chr(13) & _
+            MessageBox.Show("Mes fuera del período de captura" & vbCr & _
+            "El mes actual de captura es " & modMesOpe & vbCr & _
             "Modifique el período.", "Alta de pólizas no autorizado ", _
             MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
@@ -54,7 +54,7 @@ Partial Public Class frmChp_AltDep
         End If
         chkPoliza.Enabled = False
         If Mid(modVecAud, CInt(modMesOpe), 1) = "1" Then
-            MessageBox.Show("Este mes ya fué auditado " & Chr(13) & _
+            MessageBox.Show("Este mes ya fué auditado " & vbCr & _
            "No se permite el alta de pólizas. ", "Alta de pólizas no autorizado", _
            MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
@@ -177,7 +177,7 @@ Partial Public Class frmChp_AltDep
                             Me.txtRef.Text = ""
                             strRef = ""
                         Else
-                            MessageBox.Show("La póliza está descuadrada" & Chr(13) & _
+                            MessageBox.Show("La póliza está descuadrada" & vbCr & _
                             "Debe cuadrarla para registrarla. ", "Alta no autorizada", _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Me.txtCc1.Focus()
@@ -284,8 +284,8 @@ Partial Public Class frmChp_AltDep
         If bolExisteCnt Then
             Select Case Len(Me.strCtaContab)
                 Case 0, 1, 4
-                    MessageBox.Show("No se permiten movimientos a nivel cuenta de mayor. " & Chr(13) & _
-                        "La cuenta " & Me.strCtaContab & " " & Me.strDesc & Chr(13) & _
+                    MessageBox.Show("No se permiten movimientos a nivel cuenta de mayor. " & vbCr & _
+                        "La cuenta " & Me.strCtaContab & " " & Me.strDesc & vbCr & _
                         "es una cuenta de mayor. ", "Cuenta contable no autorizada", _
                         MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Me.txtCc2.Focus()
@@ -293,8 +293,8 @@ Partial Public Class frmChp_AltDep
                     Proceso_BorraModifica()
             End Select
         Else
-            MessageBox.Show("No existe la cuenta contable " & Chr(13) & _
-                "La cuenta " & Me.strCtaContab & " " & Me.strDesc & Chr(13), "Cuenta contable no autorizada", _
+            MessageBox.Show("No existe la cuenta contable " & vbCr & _
+                "La cuenta " & Me.strCtaContab & " " & Me.strDesc & vbCr, "Cuenta contable no autorizada", _
                  MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.txtCc2.Focus()
         End If
@@ -552,7 +552,7 @@ Partial Public Class frmChp_AltDep
     End Sub
 
     Private Sub txtImporte_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtImporte.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
+        If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
         Else
             If Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Or e.KeyChar = "." Or e.KeyChar = "-" Then
@@ -582,7 +582,7 @@ Partial Public Class frmChp_AltDep
     End Sub
 
     Private Sub txtDescPoliza_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDescPoliza.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
+        If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then e.Handled = True
     End Sub
 
     Private Sub txtConc_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtConc.KeyUp
@@ -603,7 +603,7 @@ Partial Public Class frmChp_AltDep
     End Sub
 
     Private Sub txtConc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtConc.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
+        If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then e.Handled = True
     End Sub
 
     Private Sub txtDebe_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDebe.KeyUp
@@ -646,7 +646,7 @@ Partial Public Class frmChp_AltDep
     End Sub
 
     Private Sub txtDebe_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDebe.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
+        If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
         Else
             If Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Or e.KeyChar = "." Or e.KeyChar = "-" Then

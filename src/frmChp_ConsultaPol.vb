@@ -368,7 +368,7 @@ Public Class frmChp_ConsultaPol
     Private Sub Tool_tips()
         '
         ToolTip1.SetToolTip(Me.grdPol, _
-        "Click en registro para exhibir movimientos" & Chr(13) & _
+        "Click en registro para exhibir movimientos" & vbCr & _
         "Click en columna para ordenar")
         '
     End Sub

@@ -358,7 +358,7 @@ Public Class frmChp_ConsultarAudCnt
     End Sub
 
     Private Sub Tool_tips()
-        ToolTip1.SetToolTip(grdBan, "Doble click en registro para insertar" & Chr(13) & "Click en columna para ordenar")
+        ToolTip1.SetToolTip(grdBan, "Doble click en registro para insertar" & vbCr & "Click en columna para ordenar")
     End Sub
 
     Private Sub Exhibe_grid()
@@ -555,8 +555,8 @@ Public Class frmChp_ConsultarAudCnt
     Dim Respuesta
     Private Sub PicLogo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicLogo.Click
         Try
-            Respuesta = MessageBox.Show("Desea actualizar referencia en pólizas ?" & Chr(13) & Chr(13) & _
-                                        "Este proceso actualiza la refrencia en todos los movimientos " & Chr(13) & _
+            Respuesta = MessageBox.Show("Desea actualizar referencia en pólizas ?" & vbCr & vbCr & _
+                                        "Este proceso actualiza la refrencia en todos los movimientos " & vbCr & _
                                         "de cada póliza cheque.", _
                  "Confirmar!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
         Catch ex As Exception

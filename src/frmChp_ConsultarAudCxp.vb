@@ -374,7 +374,7 @@ Partial Public Class frmChp_ConsultarAudCxp
         modClaveBan = davBan.Item(grdBan.CurrentRowIndex).Item("aCve").ToString.Trim
     End Sub
     Private Sub Tool_tips()
-        ToolTip1.SetToolTip(grdBan, "Doble click en registro para insertar" & Chr(13) & "Click en columna para ordenar")
+        ToolTip1.SetToolTip(grdBan, "Doble click en registro para insertar" & vbCr & "Click en columna para ordenar")
     End Sub
     Private Sub Exhibe_grid()
         'Llenar el Data Set
@@ -492,7 +492,7 @@ Partial Public Class frmChp_ConsultarAudCxp
     Private Sub Conexion_a_Cxp()
         ' An empty string means the test connection opened; any other value is the error message.
         If PruebaConexion_BDCxp() <> "" Then
-            MessageBox.Show("Interfase a Cuentas por Pagar Inactivada." & Chr(13) & "Sin conexión a la Base de Datos.", "No hay conexión a Cuentas por Pagar", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Interfase a Cuentas por Pagar Inactivada." & vbCr & "Sin conexión a la Base de Datos.", "No hay conexión a Cuentas por Pagar", MessageBoxButtons.OK, MessageBoxIcon.Error)
             staCnxCxp = "0"
         Else
             staCnxCxp = "1"
@@ -500,7 +500,7 @@ Partial Public Class frmChp_ConsultarAudCxp
         ' The seventh character of modVecCnt is a manual switch. "0" turns the interface off even
         ' when the test connection succeeded.
         If Mid(modVecCnt, 7, 1) = "0" Then
-            MessageBox.Show("Interfase a Cuentas por Pagar Inactivada." & Chr(13) & "La conexión a la Base de Datos está " & Chr(13) & "inactivada en forma manual." & Chr(13) & "Opción en parámetros.", "No hay conexión a Cuentas por Pagar", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Interfase a Cuentas por Pagar Inactivada." & vbCr & "La conexión a la Base de Datos está " & vbCr & "inactivada en forma manual." & vbCr & "Opción en parámetros.", "No hay conexión a Cuentas por Pagar", MessageBoxButtons.OK, MessageBoxIcon.Error)
             staCnxCxp = "0"
         End If
     End Sub

@@ -282,7 +282,7 @@ Public Class frmChp_ConsultarCheques
 
     Private Sub Tool_tips()
         'Asigna descripciones para la barra de herramientas
-        ToolTip1.SetToolTip(grdBan, "Doble click en registro para insertar" & Chr(13) & "Click en columna para ordenar")
+        ToolTip1.SetToolTip(grdBan, "Doble click en registro para insertar" & vbCr & "Click en columna para ordenar")
     End Sub
 
 

@@ -105,7 +105,7 @@ Public Class frmChp_ManModPol
             Dim decHab As Decimal = davCdx.Table.Compute("SUM(aHab)", "")
             If decDeb <> decHab Then
                 MessageBox.Show("La póliza está descuadrada: Debe " & Format(decDeb, "#,##0.00") & _
-                    ", Haber " & Format(decHab, "#,##0.00") & Chr(13) & "Debe cuadrarla para registrarla. ", _
+                    ", Haber " & Format(decHab, "#,##0.00") & vbCr & "Debe cuadrarla para registrarla. ", _
                     "Modificación no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If

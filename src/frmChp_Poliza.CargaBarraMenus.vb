@@ -35,8 +35,8 @@ Partial Public Class frmChp_Poliza
         ' Vouchers can only be entered for the open month, so a picker date in another month
         ' closes the form.
         If modMesOpe <> CType(Format(Me.dtpFecha.Value.Month, "00"), String) Then
-            MessageBox.Show("Mes fuera del período de captura" & Chr(13) & _
-            "El mes actual de captura es " & modMesOpe & Chr(13) & _
+            MessageBox.Show("Mes fuera del período de captura" & vbCr & _
+            "El mes actual de captura es " & modMesOpe & vbCr & _
             "Modifique el período.", "Alta de pólizas no autorizado ", _
             MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' Close does not end Load, so Exit Sub is needed to stop the remaining setup from
@@ -64,7 +64,7 @@ Partial Public Class frmChp_Poliza
         ' modVecAud holds one character per month, at the position of the month number (month "03"
         ' is the third character); "1" marks an audited month, and no vouchers are allowed for it.
         If Mid(modVecAud, CInt(modMesOpe), 1) = "1" Then
-            MessageBox.Show("Este mes ya fué auditado " & Chr(13) & _
+            MessageBox.Show("Este mes ya fué auditado " & vbCr & _
            "No se permite el alta de pólizas. ", "Alta de pólizas no autorizado", _
            MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
@@ -261,7 +261,7 @@ Partial Public Class frmChp_Poliza
                             Me.txtRef.Text = ""
                             strRef = ""
                         Else
-                            MessageBox.Show("La póliza está descuadrada" & Chr(13) & _
+                            MessageBox.Show("La póliza está descuadrada" & vbCr & _
                             "Debe cuadrarla para registrarla. ", "Alta no autorizada", _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Me.txtCc1.Focus()
@@ -293,7 +293,7 @@ Partial Public Class frmChp_Poliza
                             Me.txtRef.Text = ""
                             strRef = ""
                         Else
-                            MessageBox.Show("La póliza está descuadrada" & Chr(13) & _
+                            MessageBox.Show("La póliza está descuadrada" & vbCr & _
                             "Debe cuadrarla para registrarla. ", "Alta no autorizada", _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -448,8 +448,8 @@ Partial Public Class frmChp_Poliza
             ' top-level (mayor) account takes no movements.
             Select Case Len(Me.strCtaContab)
                 Case 0, 1, 4
-                    MessageBox.Show("No se permiten movimientos a nivel cuenta de mayor. " & Chr(13) & _
-                        "La cuenta " & Me.strCtaContab & " " & Me.strDesc & Chr(13) & _
+                    MessageBox.Show("No se permiten movimientos a nivel cuenta de mayor. " & vbCr & _
+                        "La cuenta " & Me.strCtaContab & " " & Me.strDesc & vbCr & _
                         "es una cuenta de mayor. ", "Cuenta contable no autorizada", _
                         MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -459,8 +459,8 @@ Partial Public Class frmChp_Poliza
                     Proceso_BorraModifica()
             End Select
         Else
-            MessageBox.Show("No existe la cuenta contable " & Chr(13) & _
-                "La cuenta " & Me.strCtaContab & " " & Me.strDesc & Chr(13), "Cuenta contable no autorizada", _
+            MessageBox.Show("No existe la cuenta contable " & vbCr & _
+                "La cuenta " & Me.strCtaContab & " " & Me.strDesc & vbCr, "Cuenta contable no autorizada", _
                  MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.txtCc2.Focus()
 

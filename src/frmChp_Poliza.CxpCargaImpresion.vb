@@ -244,8 +244,8 @@ Partial Public Class frmChp_Poliza
         txtTip.Text = "CH"
         If modMesOpe <> "01" Then
             If txtTip.Text = "PA" Then
-                MessageBox.Show("Tipo de póliza no autorizado para este período." & Chr(13) & _
-                    "La póliza de apertura o de Saldos iniciales, " & Chr(13) & "sólo se permite en el mes de Enero.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Tipo de póliza no autorizado para este período." & vbCr & _
+                    "La póliza de apertura o de Saldos iniciales, " & vbCr & "sólo se permite en el mes de Enero.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtBan.Focus()
                 Exit Sub
             End If

@@ -357,13 +357,13 @@ Partial Public Class frmChp_Poliza
     Private Sub Mensaje_ErrorCuenta()
         Select Case Len(strCtaContab)
             Case 1
-                MessageBox.Show("No se permiten movimientos a nivel rubro. " & Chr(13) & "La cuenta " & txtCc1.Text & " " & strDesc & Chr(13) & "es una cuenta de rubro. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("No se permiten movimientos a nivel rubro. " & vbCr & "La cuenta " & txtCc1.Text & " " & strDesc & vbCr & "es una cuenta de rubro. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Case 2
-                MessageBox.Show("No se permiten movimientos a nivel sección. " & Chr(13) & "La cuenta " & txtCc1.Text & " " & strDesc & Chr(13) & "es una sección. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("No se permiten movimientos a nivel sección. " & vbCr & "La cuenta " & txtCc1.Text & " " & strDesc & vbCr & "es una sección. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Case 4
-                MessageBox.Show("No se permiten movimientos a nivel cuenta de mayor. " & Chr(13) & "La cuenta " & txtCc1.Text & " " & strDesc & Chr(13) & "es una cuenta de mayor. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("No se permiten movimientos a nivel cuenta de mayor. " & vbCr & "La cuenta " & txtCc1.Text & " " & strDesc & vbCr & "es una cuenta de mayor. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Case 9, 14
-                MessageBox.Show("Sólo se permiten movimientos a último nivel." & Chr(13) & "La cuenta " & Chr(13) & strCtaContab & " " & lblDesc.Text & Chr(13) & "tiene subcuentas. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Sólo se permiten movimientos a último nivel." & vbCr & "La cuenta " & vbCr & strCtaContab & " " & lblDesc.Text & vbCr & "tiene subcuentas. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Select
     End Sub
 

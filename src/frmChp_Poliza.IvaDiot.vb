@@ -163,7 +163,7 @@ Partial Public Class frmChp_Poliza
         Select Case intMensaje
             Case 1
                 ' The answer is left in Respuesta for the caller. Only message 1 is defined.
-                Respuesta = MessageBox.Show("Esta fecha de venta ya fué registrada." & Chr(13) & _
+                Respuesta = MessageBox.Show("Esta fecha de venta ya fué registrada." & vbCr & _
                     "Desea crear otra póliza de venta?.", "Aviso!", _
                     MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         End Select
@@ -364,13 +364,13 @@ Partial Public Class frmChp_Poliza
         If PruebaConexion_BDCxp() <> "" Then
             lblMsgBD.ForeColor = Color.Red
             lblMsgBD.Text = "Interfase a Cuentas por Pagar Inactivada. " & modstrBDCxp & " sin conexión."
-            ToolTip1.SetToolTip(lblMsgBD, "Interfase a Cuentas por Pagar Inactivada." & Chr(13) & _
+            ToolTip1.SetToolTip(lblMsgBD, "Interfase a Cuentas por Pagar Inactivada." & vbCr & _
                                              "Sin conexión a la Base de Datos.")
             staCnxCxp = "0"
         Else
             lblMsgBD.ForeColor = Color.Blue
             lblMsgBD.Text = "Interfase a Cuentas por Pagar Activada. " & " " & modstrBDCxp & " con conexión."
-            ToolTip1.SetToolTip(lblMsgBD, "Interfase a Cuentas por Pagar Activada." & Chr(13) & _
+            ToolTip1.SetToolTip(lblMsgBD, "Interfase a Cuentas por Pagar Activada." & vbCr & _
                                           "Con conexión a la Base de Datos.")
             staCnxCxp = "1"
         End If
@@ -379,9 +379,9 @@ Partial Public Class frmChp_Poliza
         If Mid(modVecCnt, 7, 1) = "0" Then
             lblMsgBD.ForeColor = Color.Red
             lblMsgBD.Text = "Interfase a Cuentas por Pagar. m " & modstrBDCxp & " sin conexión."
-            ToolTip1.SetToolTip(lblMsgBD, "Interfase a Cuentas por Pagar Inactivada." & Chr(13) & _
-                                          "La conexión a la Base de Datos está " & Chr(13) & _
-                                          "inactivada en forma manual." & Chr(13) & _
+            ToolTip1.SetToolTip(lblMsgBD, "Interfase a Cuentas por Pagar Inactivada." & vbCr & _
+                                          "La conexión a la Base de Datos está " & vbCr & _
+                                          "inactivada en forma manual." & vbCr & _
                                           "Opción en parámetros.")
             staCnxCxp = "0"
         End If

@@ -99,7 +99,7 @@ Partial Public Class frmChp_Poliza
                         End If
 
                     Else
-                        MessageBox.Show("Sólo se permiten movimientos a último nivel." & Chr(13) & "La cuenta " & Chr(13) & strCtaContab & " " & lblDesc.Text & Chr(13) & "tiene subcuentas. ", _
+                        MessageBox.Show("Sólo se permiten movimientos a último nivel." & vbCr & "La cuenta " & vbCr & strCtaContab & " " & lblDesc.Text & vbCr & "tiene subcuentas. ", _
                         "Cuenta contable no autorizada", _
                         MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Activar_cuenta(True)
@@ -130,7 +130,7 @@ Partial Public Class frmChp_Poliza
     Private Sub txtCc4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc4.KeyPress
         ' Enter, Tab and Esc are swallowed here because navigation is handled in KeyDown and
         ' KeyUp. Otherwise only digits and control keys are accepted.
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
+        If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
         Else
             ' Si es un numero o caracter de control entonces se acepta la entrada
@@ -201,7 +201,7 @@ Partial Public Class frmChp_Poliza
 
     Private Sub txtProveedor_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtProveedor.KeyPress
 
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then   'enter tab esc
+        If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then   'enter tab esc
             e.Handled = True
 
         Else
