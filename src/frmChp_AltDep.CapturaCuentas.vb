@@ -64,8 +64,8 @@ Partial Public Class frmChp_AltDep
                             ' rate and added to the debit total. For example, 1,000.00 × 18.5000 +
                             ' 250.00 gives 18,750.00. The result is formatted as "#,##0.00"
                             ' because it is compared below as text.
-                            strImpXtc = CDec(CDec(txtImporte.Text) * CDec(txtTipCam.Text) + CDec(lblDebe.Text)).ToString
-                            strImpXtc = CStr(Format(CDec(strImpXtc), "#,##0.00"))
+                            strImpXtc = (CDec(txtImporte.Text) * CDec(txtTipCam.Text) + CDec(lblDebe.Text)).ToString
+                            strImpXtc = Format(CDec(strImpXtc), "#,##0.00")
                             ' This is a text comparison, not a numeric one, so lblHaber must hold
                             ' its total in the same "#,##0.00" format or the movements are never
                             ' posted.
@@ -528,7 +528,7 @@ Partial Public Class frmChp_AltDep
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()

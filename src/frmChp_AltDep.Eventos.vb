@@ -33,7 +33,7 @@ Partial Public Class frmChp_AltDep
         Proceso_inicializar()
         modMesOpe = Format(Val(modMesOpe), "00")
         modMesOpe = StrDup(2 - Len(modMesOpe.Trim), "0") & modMesOpe.Trim
-        If modMesOpe <> CType(Format(Me.dtpFecha.Value.Month, "00"), String) Then
+        If modMesOpe <> Format(Me.dtpFecha.Value.Month, "00") Then
             MessageBox.Show("Mes fuera del período de captura" & vbCr & _
             "El mes actual de captura es " & modMesOpe & vbCr & _
             "Modifique el período.", "Alta de pólizas no autorizado ", _
@@ -414,8 +414,7 @@ Partial Public Class frmChp_AltDep
         End If
     End Sub
 
-    ' The old context menu of txtConc and txtDescPoliza: as Poliza's ConConcMov and ConConcPol, it fills
-    ' the box it was opened on.
+    ' Context menu shared by txtConc and txtDescPoliza: fills the box it was opened on.
     Private Sub cmnuConConc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuConConc.Click
         Dim txtCaja As TextBox = cmnuConc.SourceControl
         Dim frmAux As New frmChp_ConsultaConc

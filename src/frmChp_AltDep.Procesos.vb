@@ -15,11 +15,10 @@ Partial Public Class frmChp_AltDep
                         "WHERE aCve='0000000000'"
             dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDCnt)
             dapCdx.Fill(dasCdx, "tblGrid")
-            davCdx = New DataView
             davCdx = dasCdx.Tables("tblGrid").DefaultView
             grdCdx.DataSource = davCdx
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             dapCdx.Dispose()
             cnnBDCnt.Close()
@@ -55,7 +54,7 @@ Partial Public Class frmChp_AltDep
                     strCtaContab = strCtaContabAnt
                     Me.strNivInf = "SELECT * FROM CntCat WHERE " & _
                                     "LEFT(CntCat_Clave,9) = " & PreparaStr(strCtaContab) & _
-                                    " AND LEN(CntCat_Clave)= " & PreparaStr("14") & ""
+                                    " AND LEN(CntCat_Clave)= " & PreparaStr("14")
                     Leer_NivelInf()
                 Case 12
                     strCtaContabAnt = strCtaContab
@@ -72,7 +71,7 @@ Partial Public Class frmChp_AltDep
                     strCtaContab = strCtaContabAnt
                     Me.strNivInf = "SELECT * FROM CntCat WHERE " & _
                                     "LEFT(CntCat_Clave,14) = " & PreparaStr(strCtaContab) & _
-                                    " AND LEN(CntCat_Clave)= " & PreparaStr("19") & ""
+                                    " AND LEN(CntCat_Clave)= " & PreparaStr("19")
                     Leer_NivelInf()
                 Case 16
                     strCtaContabAnt = strCtaContab
@@ -167,7 +166,7 @@ Partial Public Class frmChp_AltDep
                 Loop
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdConPol.Dispose()
             dapConPol.Dispose()
@@ -189,7 +188,7 @@ Partial Public Class frmChp_AltDep
                 bolExisteNivInf = True
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
@@ -217,7 +216,7 @@ Partial Public Class frmChp_AltDep
                 Loop
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
@@ -248,7 +247,7 @@ Partial Public Class frmChp_AltDep
                 Loop
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
@@ -300,7 +299,7 @@ Partial Public Class frmChp_AltDep
                     .EndEdit()
                 End With
             Catch exc As Exception
-                MessageBox.Show(exc.Message.ToString)
+                MessageBox.Show(exc.Message)
             End Try
         Else
             Try
@@ -316,7 +315,7 @@ Partial Public Class frmChp_AltDep
                     .Item(grdCdx.CurrentRowIndex).Item("aTcCdx") = decTc
                 End With
             Catch exc As Exception
-                MessageBox.Show(exc.Message.ToString)
+                MessageBox.Show(exc.Message)
             End Try
         End If
         Calcula_total()
@@ -326,7 +325,7 @@ Partial Public Class frmChp_AltDep
     Private Sub Calcula_total()
         decDebe = 0
         decHaber = 0
-        intReg = CInt(davCdx.Count.ToString)
+        intReg = davCdx.Count
         grdCdx.CurrentRowIndex = 0
         For intI = 1 To intReg
             decDebe = decDebe + CDec(davCdx.Item(grdCdx.CurrentRowIndex).Item("aDeb"))
@@ -334,8 +333,8 @@ Partial Public Class frmChp_AltDep
             grdCdx.CurrentRowIndex = intI
         Next
         lblReg.Text = davCdx.Count.ToString
-        lblDebe.Text = Format(decDebe, "#,##0.00").ToString
-        lblHaber.Text = Format(decHaber, "#,##0.00").ToString
+        lblDebe.Text = Format(decDebe, "#,##0.00")
+        lblHaber.Text = Format(decHaber, "#,##0.00")
         If lblDebe.Text = lblHaber.Text Then
             tbaPrincipal.Buttons(40).Enabled = False
         Else
@@ -347,7 +346,7 @@ Partial Public Class frmChp_AltDep
         If intReg > 0 Then grdCdx.CurrentRowIndex = intReg - 1
     End Sub
 
-    ' Poliza's bank line: with pesos it balances the voucher; otherwise the deposit debits the amount.
+    ' Bank line: with pesos it balances the voucher; otherwise the deposit debits the amount.
     Private Sub Registrar_MovTxtImporte()
         strNomCta = "EXEC sp_NomSub " & PreparaStr(strCtaContabCh.Trim)
         Leer_NomCta()
@@ -368,12 +367,12 @@ Partial Public Class frmChp_AltDep
                 Exit Sub
             End If
             If decDeb > decHab Then
-                decDif = CDec(decDeb) - CDec(decHab)
+                decDif = decDeb - decHab
                 txtDebe.Text = "0"
                 txtDebe.Text = Format(CDec(txtDebe.Text), "#,##0.00")
                 txtHaber.Text = Format(decDif, "#,##0.00")
             Else
-                decDif = CDec(decHab) - CDec(decDeb)
+                decDif = decHab - decDeb
                 txtHaber.Text = "0"
                 txtHaber.Text = Format(CDec(txtHaber.Text), "#,##0.00")
                 txtDebe.Text = Format(decDif, "#,##0.00")
@@ -385,8 +384,7 @@ Partial Public Class frmChp_AltDep
         End If
     End Sub
 
-    ' The boxes and name of a bank-side account (4, 9, 14 or 19 characters), as Poliza's three
-    ' Registrar_MovTxtImporte* each do.
+    ' Fills the account boxes and the name of a bank-side account (4, 9, 14 or 19 characters).
     Private Sub Asigna_CtaBanco(ByVal strCta As String)
         Select Case Len(strCta.Trim)
             Case 4
@@ -458,12 +456,12 @@ Partial Public Class frmChp_AltDep
                 Exit Sub
             End If
             If decDeb > decHab Then
-                decDif = CDec(decDeb) - CDec(decHab)
+                decDif = decDeb - decHab
                 txtDebe.Text = "0"
                 txtDebe.Text = Format(CDec(txtDebe.Text), "#,##0.00")
                 txtHaber.Text = Format(decDif, "#,##0.00")
             Else
-                decDif = CDec(decHab) - CDec(decDeb)
+                decDif = decHab - decDeb
                 txtHaber.Text = "0"
                 txtHaber.Text = Format(CDec(txtHaber.Text), "#,##0.00")
                 txtDebe.Text = Format(decDif, "#,##0.00")
@@ -539,7 +537,7 @@ Partial Public Class frmChp_AltDep
                     End Try
                     mCtaBanOri = lblCuentaBanco.Text
                     Try
-                        intDig = CInt(Val(darBan.GetInt32(8).ToString))
+                        intDig = darBan.GetInt32(8)
                         If intDig = 0 Then
                             intDig = intMaxDigFol
                         End If
@@ -617,7 +615,7 @@ Partial Public Class frmChp_AltDep
                 End Select
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString())
+            MessageBox.Show(ex.Message)
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
@@ -667,7 +665,6 @@ Partial Public Class frmChp_AltDep
             dapImporte.Fill(dasImporte, "tabImporte")
             datImporte = dasImporte.Tables("tabImporte")
             If Not dasImporte Is Nothing Then
-                davImporte = New DataView
                 davImporte = dasImporte.Tables("tabImporte").DefaultView
             End If
         Catch ex As Exception
@@ -696,8 +693,8 @@ Partial Public Class frmChp_AltDep
         Try
             Selecciona_strIncFolio()
             Genera_folio()
-            lblFolio.Text = StrDup(6 - Len(intFolio.ToString.Trim), "0") & intFolio.ToString.Trim
-            strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd").ToString
+            lblFolio.Text = StrDup(6 - Len(intFolio.ToString), "0") & intFolio.ToString
+            strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd")
             lblMes.Text = StrDup(2 - Len(lblMes.Text.Trim), "0") & lblMes.Text.Trim
             strClavePol = txtTip.Text + lblMes.Text + lblFolio.Text
             Try
@@ -744,7 +741,7 @@ Partial Public Class frmChp_AltDep
             Grabar_Cdx()
             Beep()
         Catch Expr As Exception
-            MessageBox.Show(Expr.Message.ToString)
+            MessageBox.Show(Expr.Message)
         Finally
             dapPol.Dispose()
         End Try
@@ -790,7 +787,7 @@ Partial Public Class frmChp_AltDep
             dapCdx.InsertCommand = cmdCdx
             dapCdx.Update(dasCdx, "tblGrid")
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             dapCdx.Dispose()
             cnnBDCntCdx.Close()
@@ -896,7 +893,7 @@ Partial Public Class frmChp_AltDep
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
@@ -1021,7 +1018,7 @@ Partial Public Class frmChp_AltDep
             cmdNomCta = New SqlCommand(strNomCta, cnnBDCntNomCta)
             strCtaM123 = cmdNomCta.ExecuteScalar()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdNomCta.Dispose()
             cnnBDCntNomCta.Close()
@@ -1036,7 +1033,7 @@ Partial Public Class frmChp_AltDep
             cmdNatCta = New SqlCommand(strNatCta, cnnBDCntNatCta)
             strNat = cmdNatCta.ExecuteScalar()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdNatCta.Dispose()
             cnnBDCntNatCta.Close()
@@ -1074,7 +1071,7 @@ Partial Public Class frmChp_AltDep
         lblMaxMov.Text = ""
         lblFolio.Text = ""
         txtDescPoliza.Text = ""
-        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd").ToString
+        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd")
         lblMes.Text = modMesOpe
         lblNomMes.Text = modNomMes
     End Sub
@@ -1273,7 +1270,6 @@ Partial Public Class frmChp_AltDep
             dapPolPro.Fill(dasPolPro, "tblPolPro")
             datPolPro = dasPolPro.Tables("tblPolPro")
             If Not dasPolPro Is Nothing Then
-                davPolPro = New DataView
                 davPolPro = dasPolPro.Tables("tblPolPro").DefaultView()
             End If
         Catch ex As Exception
@@ -1299,7 +1295,6 @@ Partial Public Class frmChp_AltDep
             dapPolCdx.Fill(dasPolCdx, "tblPolCdx")
             datPolCdx = dasPolCdx.Tables("tblPolCdx")
             If Not dasPolCdx Is Nothing Then
-                davPolCdx = New DataView
                 davPolCdx = dasPolCdx.Tables("tblPolCdx").DefaultView()
             End If
         Catch ex As Exception
@@ -1315,7 +1310,7 @@ Partial Public Class frmChp_AltDep
         Registra_Lineas(davPolCdx)
     End Sub
 
-    ' Poliza's Registra_PolPro and Registra_PolCdx: each stored line is registered as if typed.
+    ' Each stored line is registered in the grid as if it had been typed.
     Private Sub Registra_Lineas(ByVal davLineas As DataView)
         For intJ = 0 To davLineas.Count - 1
             dr3 = davLineas.Item(intJ).Row
@@ -1342,14 +1337,14 @@ Partial Public Class frmChp_AltDep
         strCtaContab = ""
         Inicializar_cuenta()
         Rango_Fecha()
-        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd").ToString()
+        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd")
     End Sub
 
     Private Sub Rango_Fecha()
         dtpFecha.MinDate = New Date(CInt(modAno), 1, 1)
         dtpFecha.MaxDate = New Date(CInt(modAno), 12, 31)
-        If Val(modAno) = Val(Today.Year.ToString) Then
-            If Val(Today.Month.ToString) = Val(modMesOpe) Then
+        If Val(modAno) = Today.Year Then
+            If Today.Month = Val(modMesOpe) Then
                 dtpFecha.MinDate = New Date(CInt(modAno), CInt(modMesOpe), 1)
                 dtpFecha.MaxDate = Today.Date
                 dtpFecha.Text = Today.ToShortDateString()

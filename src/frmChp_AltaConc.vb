@@ -34,7 +34,7 @@ Public Class frmChp_AltaConc
             Registra_seguridad()
             Me.Close()
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         End Try
     End Sub
 

@@ -56,7 +56,7 @@ Public Class frmChp_AltaCtaContab
             Registra_seguridad()
             Me.Close()
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         End Try
     End Sub
 

@@ -157,7 +157,7 @@ Public Class frmChp_ConsultaPol
                                     & Mid(modPagueseA, 1, 100)
                         Registra_seguridad()
                     Catch eError As Exception
-                        MessageBox.Show(eError.Message.ToString)
+                        MessageBox.Show(eError.Message)
                     End Try
                 Else
                     MessageBox.Show("Debe seleccionar la póliza a imprimir ", "Status", _
@@ -263,7 +263,7 @@ Public Class frmChp_ConsultaPol
                 End If
             End If
         Catch eErr As Exception
-            MessageBox.Show(eErr.Message.ToString)
+            MessageBox.Show(eErr.Message)
         Finally
             cmdPolChe.Dispose()
             dapPolChe.Dispose()
@@ -293,7 +293,7 @@ Public Class frmChp_ConsultaPol
                 End If
             End If
         Catch eErr As Exception
-            MessageBox.Show(eErr.Message.ToString)
+            MessageBox.Show(eErr.Message)
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
@@ -389,7 +389,6 @@ Public Class frmChp_ConsultaPol
             dapPol.Fill(dasPol, "grdPol")
             datPol = dasPol.Tables("grdPol")
             If Not dasPol Is Nothing Then
-                davPol = New DataView
                 davPol = dasPol.Tables("grdPol").DefaultView
                 'Exhibe grid
                 grdPol.DataSource = davPol
@@ -428,7 +427,6 @@ Public Class frmChp_ConsultaPol
             dapCdx.Fill(dasCdx, "grdCdx")
             datCdx = dasCdx.Tables("grdCdx")
             If Not dasCdx Is Nothing Then
-                davCdx = New DataView
                 davCdx = dasCdx.Tables("grdCdx").DefaultView
                 'Exhibe grid cdx
                 grdCdx.DataSource = davCdx
@@ -470,7 +468,6 @@ Public Class frmChp_ConsultaPol
             dapPolTod.Fill(dasPolTod, "grdTbl")
             datPolTod = dasPolTod.Tables("grdTbl")
             If Not dasPolTod Is Nothing Then
-                davPolTod = New DataView
                 davPolTod = dasPolTod.Tables("grdTbl").DefaultView
             End If
         Catch eErr As Exception

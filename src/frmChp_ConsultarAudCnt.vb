@@ -236,7 +236,7 @@ Public Class frmChp_ConsultarAudCnt
                     End Try
 
                 Catch ex As Exception
-                    MessageBox.Show(ex.Message.ToString)
+                    MessageBox.Show(ex.Message)
                 End Try
 
             Next
@@ -263,7 +263,7 @@ Public Class frmChp_ConsultarAudCnt
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdPol.Dispose()
             dapPol.Dispose()
@@ -375,7 +375,6 @@ Public Class frmChp_ConsultarAudCnt
             dapBan.Fill(dasBan, "grdBan")
             datBan = dasBan.Tables("grdBan")
             If Not dasBan Is Nothing Then
-                davBan = New DataView
                 davBan = dasBan.Tables("grdBan").DefaultView
                 grdBan.DataSource = davBan
                 If Not grdBan.CurrentRowIndex = -1 Then grdBan.Select(0)
@@ -429,7 +428,7 @@ Public Class frmChp_ConsultarAudCnt
             ' Exit Sub inside Try still runs the Finally block, so the connection is closed.
             Exit Sub
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdCnt.Dispose()
             cnnBDCntFec.Close()
@@ -497,7 +496,6 @@ Public Class frmChp_ConsultarAudCnt
             dapPol.Fill(dasPol, "tabPol")
             datPol = dasPol.Tables("tabPol")
             If Not dasPol Is Nothing Then
-                davPol = New DataView
                 davPol = dasPol.Tables("tabPol").DefaultView
             End If
         Catch ex As Exception
@@ -522,7 +520,6 @@ Public Class frmChp_ConsultarAudCnt
             dapCdx.Fill(dasCdx, "tabCdx")
             datCdx = dasCdx.Tables("tabCdx")
             If Not dasCdx Is Nothing Then
-                davCdx = New DataView
                 davCdx = dasCdx.Tables("tabCdx").DefaultView
                 grdCdx.DataSource = davCdx
             End If

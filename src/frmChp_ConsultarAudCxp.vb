@@ -116,7 +116,7 @@ Partial Public Class frmChp_ConsultarAudCxp
                     strActividad = "Reporte: Cheques Emitidos."
                     Registra_seguridad()
                 Catch ex As Exception
-                    MessageBox.Show(ex.Message.ToString)
+                    MessageBox.Show(ex.Message)
                 End Try
                 System.Windows.Forms.Cursor.Current = Cursors.Default
             Case 8 'Auditar
@@ -240,7 +240,7 @@ Partial Public Class frmChp_ConsultarAudCxp
                     End Try
                 Catch exError As Exception
                     ' A failure on one row is shown and the loop goes on with the next row.
-                    MessageBox.Show(exError.Message.ToString)
+                    MessageBox.Show(exError.Message)
                 End Try
             Next
             ' The connection is opened once for the whole loop and closed after it.
@@ -293,7 +293,7 @@ Partial Public Class frmChp_ConsultarAudCxp
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
@@ -408,7 +408,6 @@ Partial Public Class frmChp_ConsultarAudCxp
             datBan = dasBan.Tables("grdBan")
             'Amarrar Data View a lDAta Set
             If Not dasBan Is Nothing Then
-                davBan = New DataView
                 ' The table's DefaultView is used, so the RowFilter and Sort set later act on the
                 ' rows the grid and the report show.
                 davBan = dasBan.Tables("grdBan").DefaultView
@@ -458,7 +457,7 @@ Partial Public Class frmChp_ConsultarAudCxp
             modFec1 = dtpFecha1.Text
             modFec2 = dtpFecha2.Text
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdCnt.Dispose()
             cnnBDCntFec.Close()

@@ -104,7 +104,7 @@ Public Class frmChp_ConsultarCheques
                     End If
                     ' Index 0 is the blank entry, so the title covers all cheques. At index -1 no
                     ' case matches and modTit keeps its earlier value.
-                    Select Case Val(cmbChe.SelectedIndex)
+                    Select Case cmbChe.SelectedIndex
                         Case 0
                             modTit = "CHEQUES"
                         Case 1
@@ -216,7 +216,7 @@ Public Class frmChp_ConsultarCheques
 
         strFiltro = ""
         If Not txtNombre.Text = "" Then strFiltro = strFilNombre
-        Select Case Val(cmbChe.SelectedIndex)
+        Select Case cmbChe.SelectedIndex
             Case 1
                 If strFiltro = "" Then
                     ' A zero amount marks a cancelled cheque, so issued cheques are those with
@@ -234,7 +234,7 @@ Public Class frmChp_ConsultarCheques
                     strFiltro = strFilNombre & " AND aImp = " & PreparaStr("0")
                 End If
         End Select
-        Select Case Val(cmbMon.SelectedIndex)
+        Select Case cmbMon.SelectedIndex
             Case 1
                 If strFiltro = "" Then
                     ' aPod 0 matches Pesos (index 1) and aPod 1 matches Dólares (index 2).
@@ -309,7 +309,6 @@ Public Class frmChp_ConsultarCheques
             dapBan.Fill(dasBan, "grdBan")
             datBan = dasBan.Tables("grdBan")
             If Not dasBan Is Nothing Then
-                davBan = New DataView
                 davBan = dasBan.Tables("grdBan").DefaultView
                 grdBan.DataSource = davBan
                 If grdBan.CurrentRowIndex <> -1 Then
@@ -365,7 +364,7 @@ Public Class frmChp_ConsultarCheques
             End If
 
         Catch oExcept As Exception
-            MessageBox.Show(oExcept.Message.ToString)
+            MessageBox.Show(oExcept.Message)
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()

@@ -108,7 +108,7 @@ Partial Public Class frmChp_DatGrl
                         Me.Close()
                     End If
                 Catch exc As Exception
-                    MessageBox.Show(exc.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(exc.Message, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Case 4 'Parámetros Catálogo CxP
                 Cursor.Current = Cursors.WaitCursor
@@ -289,12 +289,12 @@ Partial Public Class frmChp_DatGrl
 
                         bolExisteRegistro = True
                     Catch exc As Exception
-                        MessageBox.Show(exc.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        MessageBox.Show(exc.Message, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                 End If
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(exc.Message, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
@@ -407,7 +407,7 @@ Partial Public Class frmChp_DatGrl
 
             Beep()
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(exc.Message, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dapCnt.Dispose()
         End Try

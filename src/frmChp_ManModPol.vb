@@ -40,7 +40,7 @@ Public Class frmChp_ManModPol
     Private Sub grdPol_Click(ByVal sender As Object, _
                 ByVal e As System.EventArgs) Handles grdPol.Click, _
                 grdPol.CurrentCellChanged
-        'Número de renglones en el grid? (Mono da 0 y no -1 en un grid vacío)
+        'Número de renglones en el grid?
         If davPol.Count > 0 Then
             'Selecciona el renglón original
             grdPol.Select(grdPol.CurrentRowIndex)
@@ -127,7 +127,7 @@ Public Class frmChp_ManModPol
             Exhibe_grid()
             grdPol.CurrentRowIndex = intI
         Catch eErr As Exception
-            MessageBox.Show(eErr.Message.ToString)
+            MessageBox.Show(eErr.Message)
         End Try
     End Sub
 

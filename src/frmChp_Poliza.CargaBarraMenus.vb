@@ -34,7 +34,7 @@ Partial Public Class frmChp_Poliza
 
         ' Vouchers can only be entered for the open month, so a picker date in another month
         ' closes the form.
-        If modMesOpe <> CType(Format(Me.dtpFecha.Value.Month, "00"), String) Then
+        If modMesOpe <> Format(Me.dtpFecha.Value.Month, "00") Then
             MessageBox.Show("Mes fuera del período de captura" & vbCr & _
             "El mes actual de captura es " & modMesOpe & vbCr & _
             "Modifique el período.", "Alta de pólizas no autorizado ", _
@@ -199,7 +199,7 @@ Partial Public Class frmChp_Poliza
                         Me.txtCc1.Focus()
                     End If
                 Catch ex As Exception
-                    MessageBox.Show(ex.Message.ToString)
+                    MessageBox.Show(ex.Message)
                 End Try
                 ' The cursor is reset after the Try, whether the block finished, left early or
                 ' threw.

@@ -50,8 +50,8 @@ Partial Public Class frmChp_Poliza
                 strPrv = txtProveedor.Text.Trim()
                 strNomPrv = txtDescripcionCheque.Text.Trim()
                 decHab = 0
-                strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd").ToString()
-                strFechaG2 = Format(CDate(modDavDoc.Item(grdDoc.CurrentRowIndex).Item("aVen")), "yyyyMMdd").ToString()
+                strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd")
+                strFechaG2 = Format(CDate(modDavDoc.Item(grdDoc.CurrentRowIndex).Item("aVen")), "yyyyMMdd")
                 strDes = modConcepto
                 decTca = modDavDoc.Item(grdDoc.CurrentRowIndex).Item("aTca")
                 strTip = modTipCxp
@@ -71,14 +71,14 @@ Partial Public Class frmChp_Poliza
                 strCdx = "INSERT INTO CxpCdx VALUES (" & PreparaStr(strClave) & "," & PreparaStr(strDoc) & "," & PreparaStr(strNum) & "," & _
                  PreparaStr(strPrv) & "," & PreparaStr(strNomPrv) & "," & PreparaStr("1") & "," & PreparaStr(CStr(decDeb)) & "," & _
                  PreparaStr(CStr(decHab)) & "," & PreparaStr(strFechaG) & "," & PreparaStr(strFechaG2) & "," & PreparaStr(strDes.Trim) & "," & _
-                 PreparaStr(CStr(decTca)) & "," & PreparaStr((strTip.Trim)) & "," & PreparaStr(strClavePol) & "," & PreparaStr(txtBan.Text.Trim()) & ")"
+                 PreparaStr(CStr(decTca)) & "," & PreparaStr(strTip.Trim) & "," & PreparaStr(strClavePol) & "," & PreparaStr(txtBan.Text.Trim()) & ")"
                 ' The statement is run by Actualiza_datosCxp, not by the adapter. An error is only
                 ' shown, so Grabar_Cxp goes on with the next document.
                 dapCdx.InsertCommand = New SqlCommand(strCdx, cnnBDCxp)
                 strDatos = strCdx
                 Actualiza_datosCxp()
             Catch ex As Exception
-                MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Finally
             dapCdx.Dispose()
@@ -407,7 +407,6 @@ Partial Public Class frmChp_Poliza
             dapCdx.Fill(dasCdx, "grdCdx")
             datCdx = dasCdx.Tables("grdCdx")
             If Not dasCdx Is Nothing Then
-                davCdx = New DataView
                 davCdx = dasCdx.Tables("grdCdx").DefaultView()
             End If
         Catch ex As Exception
@@ -435,7 +434,6 @@ Partial Public Class frmChp_Poliza
             dapPolPro.Fill(dasPolPro, "tblPolPro")
             datPolPro = dasPolPro.Tables("tblPolPro")
             If Not dasPolPro Is Nothing Then
-                davPolPro = New DataView
                 davPolPro = dasPolPro.Tables("tblPolPro").DefaultView()
             End If
         Catch ex As Exception
@@ -490,7 +488,6 @@ Partial Public Class frmChp_Poliza
             dapPolCdx.Fill(dasPolCdx, "tblPolCdx")
             datPolCdx = dasPolCdx.Tables("tblPolCdx")
             If Not dasPolCdx Is Nothing Then
-                davPolCdx = New DataView
                 davPolCdx = dasPolCdx.Tables("tblPolCdx").DefaultView()
             End If
         Catch ex As Exception
@@ -539,7 +536,7 @@ Partial Public Class frmChp_Poliza
         Rango_Fecha()
         ' Rango_Fecha runs first, so strFechaG is taken from the date after it has been clamped to
         ' the open period.
-        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd").ToString()
+        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd")
     End Sub
 #End Region
 #Region "Rango_fecha"
@@ -551,10 +548,10 @@ Partial Public Class frmChp_Poliza
         dtpFecha.MaxDate = New Date(CInt(modAno), 12, 31)
 
         ' The comparisons use Val, so a month stored as "03" matches month 3.
-        If Val(modAno) = Val(Today.Year.ToString) Then
+        If Val(modAno) = Today.Year Then
             ' In the current month of the current year, dates run from the first of the month up
             ' to today.
-            If Val(Today.Month.ToString) = Val(modMesOpe) Then
+            If Today.Month = Val(modMesOpe) Then
                 dtpFecha.MinDate = New Date(CInt(modAno), CInt(modMesOpe), 1)
                 dtpFecha.MaxDate = Today.Date
                 dtpFecha.Text = Today.ToShortDateString()

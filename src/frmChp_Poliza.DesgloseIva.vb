@@ -260,7 +260,7 @@ Partial Public Class frmChp_Poliza
         Catch ex As Exception
             ' Errors are only shown to the user, so callers must check bolExisteDoc rather than
             ' rely on an exception.
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdDocFac.Dispose()
             dapDocFac.Dispose()
@@ -482,7 +482,7 @@ Partial Public Class frmChp_Poliza
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdZon.Dispose()
             dapZon.Dispose()
@@ -517,7 +517,7 @@ Partial Public Class frmChp_Poliza
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdIvaPrv.Dispose()
             dapIvaPrv.Dispose()

@@ -65,13 +65,13 @@ Partial Public Class frmChp_Poliza
             strIncFolio2 = "EXEC dbo.sp_FolioChp " & PreparaStr(txtBan.Text)
             Genera_folio2()
 
-            lblFolioCheque.Text = StrDup(intMaxDigFol - Len(intFolio2.ToString.Trim), "0") & intFolio2.ToString.Trim
+            lblFolioCheque.Text = StrDup(intMaxDigFol - Len(intFolio2.ToString), "0") & intFolio2.ToString
             lblFolioCheque.Text = Strings.Right(lblFolioCheque.Text.Trim, intDig)
 
             txtRef.Enabled = True
             txtRef.Text = lblFolioCheque.Text
 
-            strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd").ToString
+            strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd")
 
             If Len(txtProveedor.Text) = 0 Or Val(txtProveedor.Text) = 0 Or Mid(txtProveedor.Text, 1, 1) = "" Then
                 txtProveedor.Enabled = True
@@ -109,7 +109,7 @@ Partial Public Class frmChp_Poliza
             Registra_seguridad()
 
         Catch Expr As Exception
-            MessageBox.Show(Expr.Message.ToString)
+            MessageBox.Show(Expr.Message)
         Finally
             dapPol.Dispose()
         End Try
@@ -119,9 +119,9 @@ Partial Public Class frmChp_Poliza
         Try
             Selecciona_strIncFolio()
             Genera_folio()
-            lblFolio.Text = StrDup(6 - Len(intFol.ToString.Trim), "0") & intFol.ToString.Trim
+            lblFolio.Text = StrDup(6 - Len(intFol.ToString), "0") & intFol.ToString
 
-            strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd").ToString
+            strFechaG = Format(dtpFecha.Value.Date, "yyyyMMdd")
             lblMes.Text = StrDup(2 - Len(lblMes.Text.Trim), "0") & lblMes.Text.Trim
             strClavePol = txtTip.Text + lblMes.Text + lblFolio.Text
 
@@ -174,7 +174,7 @@ Partial Public Class frmChp_Poliza
             Beep()
 
         Catch Expr As Exception
-            MessageBox.Show(Expr.Message.ToString)
+            MessageBox.Show(Expr.Message)
         Finally
             dapPol.Dispose()
         End Try
@@ -249,9 +249,6 @@ Partial Public Class frmChp_Poliza
             cnnBDCntCdx.ConnectionString = modstrcnnBDCnt
             cnnBDCntCdx.Open()
             Dim cmdCdx As SqlCommand
-
-            Dim dtFecha As String
-            dtFecha = Format(Today, "yyyyMMdd").ToString
             cmdCdx = New SqlCommand("Insert CntCdx (CntCdx_Clave,CntCdx_Cta,CntCdx_Nom,CntCdx_Des,CntCdx_Ref,CntCdx_Deb,CntCdx_Hab,CntCdx_Uuid,CntCdx_Rfc,CntCdx_Tc) values (@aClave,@aCta,@aNom,@aDes,@aRef,@aDeb,@aHab,@aUuidCdx,@aRfcCdx,@aTcCdx)")
             cmdCdx.Parameters.AddWithValue("@aClave", strClavePol)
             cmdCdx.Parameters.Add("@aCta", SqlDbType.Char, 19, "aCta")
@@ -268,7 +265,7 @@ Partial Public Class frmChp_Poliza
             dapCdx.InsertCommand = cmdCdx
             dapCdx.Update(dasCdx, "tblGrid")
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             dapCdx.Dispose()
             cnnBDCntCdx.Close()
@@ -298,7 +295,7 @@ Partial Public Class frmChp_Poliza
                 bolExistePol = True
             End If
         Catch Expr As Exception
-            MessageBox.Show(Expr.Message.ToString)
+            MessageBox.Show(Expr.Message)
         Finally
             cmdPol.Dispose()
             dapPol.Dispose()
@@ -439,7 +436,7 @@ Partial Public Class frmChp_Poliza
             cmdNomCta = New SqlCommand(strNomCta, cnnBDCntNomCta)
             strCtaM123 = cmdNomCta.ExecuteScalar()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdNomCta.Dispose()
             cnnBDCntNomCta.Close()
@@ -474,7 +471,7 @@ Partial Public Class frmChp_Poliza
 
             End If
         Catch Expr As Exception
-            MessageBox.Show(Expr.Message.ToString)
+            MessageBox.Show(Expr.Message)
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()

@@ -40,7 +40,7 @@ Partial Public Class frmChp_Poliza
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             cmdCnt.Dispose()
@@ -86,7 +86,7 @@ Partial Public Class frmChp_Poliza
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             cmdCnt.Dispose()
@@ -104,7 +104,7 @@ Partial Public Class frmChp_Poliza
             strNat = cmdNatCta.ExecuteScalar()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
 
         Finally
             cmdNatCta.Dispose()
@@ -152,7 +152,7 @@ Partial Public Class frmChp_Poliza
         txtDescPoliza.Text = ""
         ' The date is turned into eight digits, year then month then day, so it sorts correctly as
         ' text. CDate reads the picker text using the current culture.
-        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd").ToString
+        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd")
         lblMes.Text = modMesOpe
         lblNomMes.Text = modNomMes
     End Sub
@@ -449,7 +449,7 @@ Partial Public Class frmChp_Poliza
     ''' the previous row's document is not read again for this one.
     ''' </summary>
     Private Sub Grabar_Diot()
-        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd").ToString
+        strFechaG = Format(CDate(dtpFecha.Text), "yyyyMMdd")
         If modDavDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             For intDocs = 0 To modDavDoc.Count - 1
@@ -565,7 +565,7 @@ Partial Public Class frmChp_Poliza
             Actualiza_datosDot(prmDot)
 
         Catch expInsert As Exception
-            MessageBox.Show(expInsert.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(expInsert.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             dapDot.Dispose()

@@ -15,11 +15,10 @@ Partial Public Class frmChp_Poliza
                         "WHERE aCve='0000000000'"
             dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDCnt)
             dapCdx.Fill(dasCdx, "tblGrid")
-            davCdx = New DataView
             davCdx = dasCdx.Tables("tblGrid").DefaultView
             grdCdx.DataSource = davCdx
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             dapCdx.Dispose()
             cnnBDCnt.Close()
@@ -67,7 +66,7 @@ Partial Public Class frmChp_Poliza
                     ' whose first 9 characters equal this key.
                     Me.strNivInf = "SELECT * FROM CntCat WHERE " & _
                                     "LEFT(CntCat_Clave,9) = " & PreparaStr(strCtaContab) & _
-                                    " AND LEN(CntCat_Clave)= " & PreparaStr("14") & ""
+                                    " AND LEN(CntCat_Clave)= " & PreparaStr("14")
                     Leer_NivelInf()
                 Case 12
                     strCtaContabAnt = strCtaContab
@@ -84,7 +83,7 @@ Partial Public Class frmChp_Poliza
                     strCtaContab = strCtaContabAnt
                     Me.strNivInf = "SELECT * FROM CntCat WHERE " & _
                                     "LEFT(CntCat_Clave,14) = " & PreparaStr(strCtaContab) & _
-                                    " AND LEN(CntCat_Clave)= " & PreparaStr("19") & ""
+                                    " AND LEN(CntCat_Clave)= " & PreparaStr("19")
                     Leer_NivelInf()
                 Case 16
                     strCtaContabAnt = strCtaContab
@@ -171,7 +170,7 @@ Partial Public Class frmChp_Poliza
                 Loop
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdConPol.Dispose()
             dapConPol.Dispose()
@@ -196,7 +195,7 @@ Partial Public Class frmChp_Poliza
                 bolExisteNivInf = True
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
@@ -223,7 +222,7 @@ Partial Public Class frmChp_Poliza
                 Loop
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
@@ -260,7 +259,7 @@ Partial Public Class frmChp_Poliza
                 Loop
             End If
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString)
+            MessageBox.Show(exc.Message)
         Finally
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
@@ -355,7 +354,7 @@ Partial Public Class frmChp_Poliza
                     .EndEdit()
                 End With
             Catch exc As Exception
-                MessageBox.Show(exc.Message.ToString)
+                MessageBox.Show(exc.Message)
             End Try
         Else
             Try
@@ -372,7 +371,7 @@ Partial Public Class frmChp_Poliza
                     .Item(grdCdx.CurrentRowIndex).Item("aTcCdx") = decTc
                 End With
             Catch exc As Exception
-                MessageBox.Show(exc.Message.ToString)
+                MessageBox.Show(exc.Message)
             End Try
         End If
 
@@ -399,13 +398,13 @@ Partial Public Class frmChp_Poliza
                     .EndEdit()
                 End With
             Catch exc As Exception
-                MessageBox.Show(exc.Message.ToString)
+                MessageBox.Show(exc.Message)
             End Try
         Else
             Try
 
             Catch exc As Exception
-                MessageBox.Show(exc.Message.ToString)
+                MessageBox.Show(exc.Message)
             End Try
         End If
 
@@ -424,7 +423,7 @@ Partial Public Class frmChp_Poliza
         decDebe = 0
         decHaber = 0
 
-        intReg = CInt(davCdx.Count.ToString)
+        intReg = davCdx.Count
 
         grdCdx.CurrentRowIndex = 0
         For intI = 1 To intReg
@@ -435,8 +434,8 @@ Partial Public Class frmChp_Poliza
 
         lblReg.Text = davCdx.Count.ToString
 
-        lblDebe.Text = Format(decDebe, "#,##0.00").ToString
-        lblHaber.Text = Format(decHaber, "#,##0.00").ToString
+        lblDebe.Text = Format(decDebe, "#,##0.00")
+        lblHaber.Text = Format(decHaber, "#,##0.00")
 
         ' Balance is judged on the text rounded to two decimals, so 1,000.004 against 1,000.00
         ' counts as balanced. Button 40 is enabled only while the two sides differ.
@@ -509,12 +508,12 @@ Partial Public Class frmChp_Poliza
             ' Puts the difference on the opposite side so the new line balances the voucher. For
             ' example, debits of 1,500.00 and credits of 1,000.00 give a credit line of 500.00.
             If decDeb > decHab Then
-                decDif = CDec(decDeb) - CDec(decHab)
+                decDif = decDeb - decHab
                 txtDebe.Text = "0"
                 txtDebe.Text = Format(CDec(txtDebe.Text), "#,##0.00")
                 txtHaber.Text = Format(decDif, "#,##0.00")
             Else
-                decDif = CDec(decHab) - CDec(decDeb)
+                decDif = decHab - decDeb
                 txtHaber.Text = "0"
                 txtHaber.Text = Format(CDec(txtHaber.Text), "#,##0.00")
                 txtDebe.Text = Format(decDif, "#,##0.00")
@@ -572,12 +571,12 @@ Partial Public Class frmChp_Poliza
             End If
 
             If decDeb > decHab Then
-                decDif = CDec(decDeb) - CDec(decHab)
+                decDif = decDeb - decHab
                 txtDebe.Text = "0"
                 txtDebe.Text = Format(CDec(txtDebe.Text), "#,##0.00")
                 txtHaber.Text = Format(decDif, "#,##0.00")
             Else
-                decDif = CDec(decHab) - CDec(decDeb)
+                decDif = decHab - decDeb
                 txtHaber.Text = "0"
                 txtHaber.Text = Format(CDec(txtHaber.Text), "#,##0.00")
                 txtDebe.Text = Format(decDif, "#,##0.00")

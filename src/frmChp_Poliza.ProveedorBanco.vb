@@ -369,7 +369,7 @@ Partial Public Class frmChp_Poliza
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString())
+            MessageBox.Show(ex.Message)
 
         Finally
             cmdPrv.Dispose()
@@ -528,7 +528,7 @@ Partial Public Class frmChp_Poliza
                     ' A zero digit count in the bank row falls back to intMaxDigFol. If the read
                     ' fails, intDig keeps its previous value.
                     Try
-                        intDig = CInt(Val(darBan.GetInt32(8).ToString))
+                        intDig = darBan.GetInt32(8)
                         If intDig = 0 Then
                             intDig = intMaxDigFol
                         End If
@@ -656,7 +656,7 @@ Partial Public Class frmChp_Poliza
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString())
+            MessageBox.Show(ex.Message)
 
         Finally
             cmdBan.Dispose()
@@ -740,7 +740,6 @@ Partial Public Class frmChp_Poliza
             datImporte = dasImporte.Tables("tabImporte")
 
             If Not dasImporte Is Nothing Then
-                davImporte = New DataView
 
                 davImporte = dasImporte.Tables("tabImporte").DefaultView
 
@@ -749,7 +748,7 @@ Partial Public Class frmChp_Poliza
 
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             dapImporte.Dispose()
             ' Disposing the DataSet does not clear its tables, so Exhibe_Saldo can still read the

@@ -70,11 +70,9 @@ Partial Public Class frmChp_Poliza
             MessageBox.Show("Debe asignar Rfc del beneficiario ", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End If
-        Dim intLonRfc As Integer
         ' Length is measured after trimming; only 12 or 13 characters pass, e.g. "  ABC123456XY9 "
         ' counts as 12.
-        intLonRfc = Len(Me.txtRfcBenef.Text.Trim())
-        Select Case intLonRfc
+        Select Case Len(Me.txtRfcBenef.Text.Trim())
             Case 12, 13
                 'ok
             Case Else
@@ -110,7 +108,7 @@ Partial Public Class frmChp_Poliza
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
@@ -158,7 +156,7 @@ Partial Public Class frmChp_Poliza
                     Try
                         modPiva = darCxp.GetDecimal(15)
                     Catch ex As Exception
-                        modPiva = CDec("0")
+                        modPiva = 0
                     End Try
                     Try
                         modAlm = darCxp.GetString(18)
@@ -216,7 +214,7 @@ Partial Public Class frmChp_Poliza
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdCxp.Dispose()
             dapCxp.Dispose()
@@ -267,7 +265,7 @@ Partial Public Class frmChp_Poliza
                 End If
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
