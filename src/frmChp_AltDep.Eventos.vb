@@ -13,12 +13,6 @@ Imports ControlTextBoxStringNup
 
 Partial Public Class frmChp_AltDep
     Inherits System.Windows.Forms.Form
-#Region " Windows Form Designer generated code "
-
-#Disable Warning IDE1006 ' Naming Styles
-#Enable Warning IDE1006 ' Naming Styles
-#End Region
-
     Private Sub frmChp_AltDep_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         strPF = System.Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then

@@ -46,7 +46,7 @@ Public Class frmChp_ConsultarCheques
     ''' </summary>
     Private bLoad As Boolean = True
 
-#Region " Windows Form Designer generated code "
+#Region " Event handlers "
 
     Private Sub frmChp_ConsultarCheques_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '****************Se visualiza con el logo del cliente****************************************

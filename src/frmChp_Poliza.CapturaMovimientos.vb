@@ -5,7 +5,7 @@ Imports System.IO.StringWriter
 Partial Public Class frmChp_Poliza
     Inherits System.Windows.Forms.Form
 
-#Region " Código generado por el Diseñador de Windows Forms "
+#Region "TEXTBOX Control's Events"
 
     Private Sub txtImporte_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtImporte.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then

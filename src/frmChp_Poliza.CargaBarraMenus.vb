@@ -4,10 +4,6 @@ Imports System.Data.SqlClient
 Partial Public Class frmChp_Poliza
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     Private Sub frmChp_Poliza_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Propósito: Identificar arquitectura para instanciar rutas en ambientes de 32 y 64 bits

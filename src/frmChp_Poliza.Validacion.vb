@@ -1,10 +1,6 @@
 Imports System.Data.SqlClient
 Partial Public Class frmChp_Poliza
     Inherits System.Windows.Forms.Form
-#Region "Declaración de Variables"
-
-#End Region
-
 #Region "Validar Información"
 
     Private Function Validar_Info() As Boolean
